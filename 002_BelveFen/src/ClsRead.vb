@@ -1,0 +1,154 @@
+Imports System.IO
+''' <summary>
+''' Loads company details from BelveFen.txt, in the folder given to the constructor or else the
+''' application folder.
+''' </summary>
+Public Class ClsRead
+    Private m_Empresa As String
+    Private m_Morada As String
+    Private m_Cidade As String
+    Private m_CPostal As String
+    Private m_NIF As String
+    Private m_Pais As String
+    Private m_Path As String
+    Private m_CSCity As String
+    Private m_CSNumero As String
+    Private m_CSocial As Decimal
+    Private m_Mensagem As String
+
+    Public Sub New(ByVal Path As String)
+        m_Path = Path
+    End Sub
+
+    Public Sub New()
+        m_Path = My.Application.Info.DirectoryPath
+    End Sub
+
+    Public ReadOnly Property Mensagem() As String
+        Get
+            Return m_Mensagem
+        End Get
+    End Property
+
+    Public ReadOnly Property Empresa() As String
+        Get
+            Return m_Empresa
+        End Get
+    End Property
+
+    Public ReadOnly Property Morada() As String
+        Get
+            Return m_Morada
+        End Get
+    End Property
+
+    Public ReadOnly Property CPostal() As String
+        Get
+            Return m_CPostal
+        End Get
+    End Property
+
+
+    Public ReadOnly Property NIF() As String
+        Get
+            Return m_NIF
+        End Get
+    End Property
+
+    Public ReadOnly Property Cidade() As String
+        Get
+            Return m_Cidade
+        End Get
+    End Property
+
+    Public ReadOnly Property Pais() As String
+        Get
+            Return m_Pais
+        End Get
+    End Property
+
+    Public ReadOnly Property CSCity() As String
+        Get
+            Return m_CSCity
+        End Get
+    End Property
+
+    Public ReadOnly Property CSNumero() As String
+        Get
+            Return m_CSNumero
+        End Get
+    End Property
+
+    Public ReadOnly Property CSocial() As Decimal
+        Get
+            Return m_CSocial
+        End Get
+    End Property
+
+    Public Function ReadFile() As Boolean
+        Dim RetErr As String = ""
+        Dim RetVal As Boolean = True
+
+        Dim myFStream As FileStream
+        Dim myStreamR As StreamReader
+        Dim decChr As Char
+        Dim decPonto As Decimal = 1.5D
+
+        Try
+            myFStream = New FileStream(m_Path & "\BelveFen.txt", FileMode.Open, FileAccess.Read, FileShare.Read)
+            ' Encoding.Default is the system ANSI code page.
+            myStreamR = New StreamReader(myFStream, System.Text.Encoding.Default)
+            myStreamR.BaseStream.Seek(0, SeekOrigin.Begin)
+
+            Dim cCamp As String = ""
+            Dim [cStr] As String = ""
+
+            While myStreamR.Peek > -1
+                RetErr = myStreamR.ReadLine
+                ' Lines are "NN=value", e.g. "05=123" gives code "05" and value "123". Shorter
+                ' lines, lines without "=" at index 2 and unknown codes are skipped; a repeated
+                ' code keeps its last value.
+                If RetErr.Length > 2 AndAlso RetErr.Substring(2, 1) = "=" Then
+                    cCamp = RetErr.Substring(0, 2)
+                    [cStr] = RetErr.Substring(3)
+
+                    Select Case cCamp
+                        Case "01"   'Empresa (nome para ficheiro)
+                            m_Empresa = "" & [cStr].Trim
+                        Case "02"   'Morada
+                            m_Morada = "" & [cStr].Trim
+                        Case "03"   'Cidade
+                            m_Cidade = "" & [cStr].Trim
+                        Case "04"   'Codigo Postal
+                            m_CPostal = "" & [cStr].Trim
+                        Case "05"   'NIF
+                            m_NIF = "" & [cStr].Trim
+                        Case "06"
+                            m_CSCity = "" & [cStr].Trim
+                        Case "07"
+                            m_CSNumero = "" & [cStr].Trim
+                        Case "08"   'Capital social
+                            ' 1.5 formatted as "#.#" shows the current culture's decimal separator
+                            ' at index 1; the value is switched to that separator so CDec parses
+                            ' it, e.g. "1000.50" becomes "1000,50" under a comma culture.
+                            If decPonto.ToString("#.#").Substring(1, 1) = "." Then
+                                [cStr] = [cStr].Replace(",", ".")
+                            Else
+                                [cStr] = [cStr].Replace(".", ",")
+                            End If
+                            ' An empty or non-numeric value makes CDec throw, and the IOException
+                            ' handler below does not catch it.
+                            m_CSocial = CDec("" & [cStr].Trim)
+                    End Select
+                End If
+            End While
+
+            myFStream.Close()
+        Catch ioEx As IO.IOException
+            m_Mensagem = "ERRO AO LER DADOS EMPRESA.txt >" & ioEx.Message
+            RetVal = False
+        End Try
+
+        Return RetVal
+    End Function
+End Class
