@@ -215,7 +215,7 @@ Public Module Rotinas
     Public Function DescodificarSenha(ByVal Senha As String) As String
         ' Strings without the [SS] prefix, or of four characters or fewer, come back unchanged.
         Dim Resultado As String = Senha
-        Dim OCrip As New Cls2001Criptar
+        Dim OCrip As New cls2004Criptar
         Dim OCrip_V As New cls0000Criptar
         Dim nOfuscar As Short
         Dim nInd As Short

@@ -1214,7 +1214,7 @@ Namespace Cyraren.Classes
         End Function
 
         Private Function ExcedeuLimite(ByVal oConn As SqlClient.SqlConnection, ByVal info As ClsCfgPosto) As Boolean
-            Dim Crypt As Cls2001Criptar
+            Dim Crypt As cls2004Criptar
             Dim sInfo As String = ""
             Dim dData As String = ""
             Dim SNumSerie As String = ""
@@ -1226,7 +1226,7 @@ Namespace Cyraren.Classes
 
             sInfo = Mid("PAGA A HORAS E PODES USAR", 1, 14) & "060000" & Mid(EmpresaNome, 15, 10) & dData & Mid("QUE GRANDE CALOTEIRO", 26, 22)
 
-            Crypt = New Cls2001Criptar
+            Crypt = New cls2004Criptar
             sCampoLocal = "DAT" & ListaOpcoes
             Crypt.DoEncrypta(sInfo, sCampoLocal)
             sInfo = Crypt.Texto

@@ -68,9 +68,9 @@ Namespace Cyraren.Classes
             Pwd1 = ""
             PwdUtil = ""
 
-            Dim Critor1 As Cls2001Criptar
+            Dim Critor1 As cls2004Criptar
             Dim Critor As clsCriptar7
-            Critor1 = New Cls2001Criptar
+            Critor1 = New cls2004Criptar
             Critor = New clsCriptar7
             lista = New List(Of Registo)
 
