@@ -1,7 +1,14 @@
 #!/bin/bash
-# The project's test command: builds the three parts and the tests, then runs the tests under Mono.
+# The project's test command: builds the three parts, the SQL Server stand-in and the tests, starts
+# the stand-in on a fresh data folder, runs the tests under Mono and Xvfb, then stops the stand-in.
 set -e
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
+dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q
 dotnet build tests/Tests.vbproj -nologo -v q
-mono tests/bin/Debug/net48/Tests.exe "$@"
+DATA=$(mktemp -d)
+dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --data "$DATA" > "$DATA/server.log" 2>&1 &
+SERVER=$!
+trap 'kill $SERVER 2>/dev/null; rm -rf "$DATA"' EXIT
+for i in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null && break; sleep 0.2; done
+xvfb-run -a mono tests/bin/Debug/net48/Tests.exe "$@"
