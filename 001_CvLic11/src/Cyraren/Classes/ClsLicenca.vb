@@ -1055,7 +1055,7 @@ Namespace Cyraren.Classes
                         AppEmpCAE = EmpresaCAE
 
                         RsData.Close()
-                        Valida = IdentificarMotorSQL(OConn)
+                        Valida = IdentificarMotorSQL(OConn) AndAlso Valida
                     End If    'verificar validade
                 Else
                     RsData.Close()
@@ -1067,12 +1067,15 @@ Namespace Cyraren.Classes
             Catch eSQL As SqlClient.SqlException
                 ErroNumero = 200
                 mvarMensagem = eSQL.Message
+                Valida = False
             Catch eDT As System.Data.DataException
                 ErroNumero = 300
                 mvarMensagem = eDT.Message
+                Valida = False
             Catch ex As Exception
                 ErroNumero = 400
                 mvarMensagem = ex.Message
+                Valida = False
             End Try
             Return Valida
 
