@@ -1,7 +1,7 @@
 Imports System.IO
 ''' <summary>
-''' Loads company details from BelveFen.txt, in the folder given to the constructor or else the
-''' application folder.
+''' Loads company details from BelveFen.txt, or from <Code>.txt when a code is given, in the
+''' folder given to the constructor or else the application folder.
 ''' </summary>
 Public Class ClsRead
     Private m_Empresa As String
@@ -15,9 +15,16 @@ Public Class ClsRead
     Private m_CSNumero As String
     Private m_CSocial As Decimal
     Private m_Mensagem As String
+    Private m_Code As String
+    Private m_AnoCTB As Integer
 
     Public Sub New(ByVal Path As String)
         m_Path = Path
+    End Sub
+
+    Public Sub New(ByVal Path As String, ByVal Code As String)
+        m_Path = Path
+        m_Code = Code
     End Sub
 
     Public Sub New()
@@ -85,6 +92,15 @@ Public Class ClsRead
         End Get
     End Property
 
+    ''' <summary>
+    ''' The accounting year, code 09.
+    ''' </summary>
+    Public ReadOnly Property AnoCTB() As Integer
+        Get
+            Return m_AnoCTB
+        End Get
+    End Property
+
     Public Function ReadFile() As Boolean
         Dim RetErr As String = ""
         Dim RetVal As Boolean = True
@@ -95,7 +111,7 @@ Public Class ClsRead
         Dim decPonto As Decimal = 1.5D
 
         Try
-            myFStream = New FileStream(m_Path & "\BelveFen.txt", FileMode.Open, FileAccess.Read, FileShare.Read)
+            myFStream = New FileStream(m_Path & "\" & If(String.IsNullOrEmpty(m_Code), "BelveFen", m_Code) & ".txt", FileMode.Open, FileAccess.Read, FileShare.Read)
             ' Encoding.Default is the system ANSI code page.
             myStreamR = New StreamReader(myFStream, System.Text.Encoding.Default)
             myStreamR.BaseStream.Seek(0, SeekOrigin.Begin)
@@ -139,6 +155,8 @@ Public Class ClsRead
                             ' An empty or non-numeric value makes CDec throw, and the IOException
                             ' handler below does not catch it.
                             m_CSocial = CDec("" & [cStr].Trim)
+                        Case "09"   'Ano da contabilidade
+                            m_AnoCTB = CInt([cStr].Trim)
                     End Select
                 End If
             End While

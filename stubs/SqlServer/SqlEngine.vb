@@ -302,7 +302,7 @@ Public Class SqlEngine
             p = Regex.Replace(p, "\bISNULL\s*\(", "IFNULL(", RegexOptions.IgnoreCase)
             p = Regex.Replace(p, "\[?dbo\]?\.", "", RegexOptions.IgnoreCase)
             p = Regex.Replace(p, "\b(NON)?CLUSTERED\b", "", RegexOptions.IgnoreCase)
-            p = Regex.Replace(p, "\bINT\s+IDENTITY\s*\(\s*\d+\s*,\s*\d+\s*\)(\s+NOT\s+NULL)?(\s+PRIMARY\s+KEY)?", "INTEGER PRIMARY KEY AUTOINCREMENT", RegexOptions.IgnoreCase)
+            p = Regex.Replace(p, "\bINT(EGER)?\s+IDENTITY\s*\(\s*\d+\s*,\s*\d+\s*\)(\s+NOT\s+NULL)?(\s+PRIMARY\s+KEY)?", "INTEGER PRIMARY KEY AUTOINCREMENT", RegexOptions.IgnoreCase)
             If sUpper.StartsWith("CREATE TABLE") OrElse sUpper.StartsWith("ALTER TABLE") Then
                 p = Regex.Replace(p, "\b(N?VARCHAR|N?CHAR)\s*\(\s*(\d+|MAX)\s*\)", "$0 COLLATE NOCASE", RegexOptions.IgnoreCase)
             End If
