@@ -130,4 +130,102 @@ Public Class SAFTv3Tests
         Assert.False(File.Exists(sFile))
     End Sub
 
+    ''' <summary>Sets the file and clicks Verificar or Analizar; returns the messages shown.</summary>
+    Private Shared Function Clicar(ByVal oForm As frmSAFT, ByVal sBotao As String, ByVal sFile As String) As List(Of String)
+        Controlo(Of TextBox)(oForm, "NomeFile").Text = sFile
+        Controlo(Of Button)(oForm, sBotao).Enabled = True
+        Return Mensagens(Sub() Controlo(Of Button)(oForm, sBotao).PerformClick())
+    End Function
+
+    Private Shared Function Contabilidade(ByVal oForm As frmSAFT, ByVal sFile As String) As List(Of String)
+        Return Criar(oForm, sFile, New Date(2024, 1, 1), New Date(2024, 12, 31))
+    End Function
+
+    <Fact>
+    Public Sub WritesTheAccountingFile()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "SAFT_CTB.xml")
+        Using oForm As frmSAFT = Abrir(NovaBase("Contabilidade.sql", "SAFTv3CTB.sql"), "CTB")
+            Assert.Equal(New Date(2024, 1, 1), Controlo(Of DateTimePicker)(oForm, "DataInicial").Value.Date)
+            Assert.Equal("Ficheiro SAF-T Gerado com sucesso.", String.Join("|", Contabilidade(oForm, sFile)))
+            Assert.Contains("Erro(*): Nif da Entidade -> C900", Controlo(Of TextBox)(oForm, "Info").Text)
+        End Using
+
+        Dim oFile As AuditFile
+        Using oReader As New StreamReader(sFile)
+            oFile = DirectCast(New XmlSerializer(GetType(AuditFile)).Deserialize(oReader), AuditFile)
+        End Using
+        Assert.Equal(TaxAccountingBasis.C, oFile.Header.TaxAccountingBasis)
+        ' Accounts from 1 to 8 only; 2111 is a customer account, 2211 is linked to supplier F001.
+        Dim oContas As GeneralLedger() = oFile.MasterFiles.OfType(Of GeneralLedger).ToArray()
+        Assert.Equal("1111|2111|2211|243|62|71", String.Join("|", oContas.Select(Function(c) c.AccountID)))
+        Assert.Equal(500D, oContas(0).OpeningDebitBalance)
+        Assert.Equal(80D, oContas(2).OpeningCreditBalance)
+        Assert.Equal("2111:123456789|C900:999999990", String.Join("|", oFile.MasterFiles.OfType(Of Customer).Select(Function(c) c.CustomerID & ":" & c.CustomerTaxID)))
+        Assert.Equal("C900|F001", String.Join("|", oFile.MasterFiles.OfType(Of Supplier).Select(Function(c) c.SupplierID)))
+        Assert.Equal("Faro", oFile.MasterFiles.OfType(Of Supplier).Last().BillingAddress.City)
+
+        With oFile.GeneralLedgerEntries
+            Assert.Equal("3", .NumberOfEntries)
+            Assert.Equal(209.1D, .TotalDebit)
+            Assert.Equal(209.1D, .TotalCredit)
+            Assert.Equal("10|20", String.Join("|", .Journal.Select(Function(j) j.JournalID)))
+            Assert.Equal("2024-01-15 10 FT1|2024-02-03 10 FT2", String.Join("|", .Journal(0).Transaction.Select(Function(t) t.TransactionID)))
+            With .Journal(0).Transaction(0)
+                Assert.Equal("Venda a cliente", .Description)
+                Assert.Equal("ana", .SourceID)
+                Assert.Equal("2111", .CustomerID)
+                Assert.Equal(3, .Line.Length)
+                Assert.Equal(ItemChoiceType1.DebitAmount, .Line(0).ItemElementName)
+                Assert.Equal(123D, .Line(0).Item)
+                Assert.Equal(ItemChoiceType1.CreditAmount, .Line(2).ItemElementName)
+            End With
+            ' The entity named on the line; the analytic account 91 stays out.
+            Assert.Equal("C900", .Journal(0).Transaction(1).CustomerID)
+            Assert.Equal(3, .Journal(0).Transaction(1).Line.Length)
+            With .Journal(1).Transaction(0)
+                Assert.Equal("Factura de compra", .Description)
+                Assert.Equal("F001", .SupplierID)
+                Assert.True(.CustomerID Is Nothing)
+            End With
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub VerificarReportsAValidFileAndEachErrorOfAnEditedOne()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "SAFT_Verificar.xml")
+        Using oForm As frmSAFT = Abrir(NovaBase("Contabilidade.sql", "SAFTv3CTB.sql"), "CTB")
+            Contabilidade(oForm, sFile)
+            Assert.Equal("Ficheiro SAF-T válido.", String.Join("|", Clicar(oForm, "btn_validar", sFile)))
+            Assert.Contains("Ficheiro válido.", Controlo(Of TextBox)(oForm, "Info").Text)
+
+            File.WriteAllText(sFile, File.ReadAllText(sFile).Replace("<TotalDebit>209.10</TotalDebit>", "<TotalDebit>muito</TotalDebit>"))
+            Assert.Equal("O ficheiro SAF-T tem 1 erro(s).", String.Join("|", Clicar(oForm, "btn_validar", sFile)))
+            Assert.Contains("Linha 124, posição 24: ", Controlo(Of TextBox)(oForm, "Info").Text)
+
+            Assert.Contains("Erro IO:", String.Join("|", Clicar(oForm, "btn_validar", sFile & ".nao")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnalizarReportsCountsAndTotalsAndNoticesADifference()
+        Dim sFact As String = Path.Combine(Path.GetTempPath(), "SAFT_AnalizarFact.xml")
+        Facturacao(BaseComDocumentos(), sFact)
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "SAFT_AnalizarCTB.xml")
+        Using oForm As frmSAFT = Abrir(NovaBase("Contabilidade.sql", "SAFTv3CTB.sql"), "CTB")
+            Contabilidade(oForm, sFile)
+            Assert.Equal("Análise concluída sem diferenças.", String.Join("|", Clicar(oForm, "btn_analizar", sFact)))
+            Dim sInfo As String = Controlo(Of TextBox)(oForm, "Info").Text
+            Assert.Contains("Customer: 3" & vbCrLf & "Supplier: 0" & vbCrLf & "Product: 5" & vbCrLf & "TaxTable: 1", sInfo)
+            Assert.Contains("Documentos: 3 / 3" & vbCrLf & "Débito: 130.00 / 130.00" & vbCrLf & "Crédito: 10.00 / 10.00", sInfo)
+
+            Assert.Equal("Análise concluída sem diferenças.", String.Join("|", Clicar(oForm, "btn_analizar", sFile)))
+            Assert.Contains("GeneralLedger: 6" & vbCrLf & "Customer: 2" & vbCrLf & "Supplier: 2", Controlo(Of TextBox)(oForm, "Info").Text)
+            Assert.Contains("Movimentos: 3 / 3", Controlo(Of TextBox)(oForm, "Info").Text)
+
+            File.WriteAllText(sFile, File.ReadAllText(sFile).Replace("<TotalCredit>209.10</TotalCredit>", "<TotalCredit>200.00</TotalCredit>"))
+            Assert.Equal("Análise concluída com 1 diferença(s).", String.Join("|", Clicar(oForm, "btn_analizar", sFile)))
+            Assert.Contains("Crédito: 209.10 / 200.00 <- DIFERENÇA", Controlo(Of TextBox)(oForm, "Info").Text)
+        End Using
+    End Sub
+
 End Class

@@ -315,4 +315,112 @@ Partial Public Class frmSAFT
 
     End Function
 
+    ''' <summary>
+    ''' Verificar: validates the chosen file against the schema of the classes WriteXML serializes and
+    ''' lists each error with its line and position.
+    ''' </summary>
+    Private Sub btn_validar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_validar.Click
+        Dim Erros As Integer = 0
+        IniciarInfo()
+        AddInfo("Verificar " & NomeFile.Text)
+        Try
+            Dim Esquemas As New Serialization.XmlSchemas
+            Dim Exportador As New Serialization.XmlSchemaExporter(Esquemas)
+            Exportador.ExportTypeMapping(New Serialization.XmlReflectionImporter().ImportTypeMapping(GetType(AuditFile)))
+            Dim Definicoes As New XmlReaderSettings
+            Definicoes.ValidationType = ValidationType.Schema
+            For Each Esquema As XmlSchema In Esquemas
+                Definicoes.Schemas.Add(Esquema)
+            Next
+            AddHandler Definicoes.ValidationEventHandler, Sub(o As Object, ev As ValidationEventArgs)
+                                                              Erros += 1
+                                                              AddInfo("Linha " & ev.Exception.LineNumber & ", posição " & ev.Exception.LinePosition & ": " & ev.Message)
+                                                          End Sub
+            Using Leitor As XmlReader = XmlReader.Create(NomeFile.Text, Definicoes)
+                While Leitor.Read()
+                End While
+            End Using
+            If Erros = 0 Then
+                AddInfo("Ficheiro válido.")
+                MsgBox("Ficheiro SAF-T válido.", MsgBoxStyle.OkOnly)
+            Else
+                MsgBox("O ficheiro SAF-T tem " & Erros & " erro(s).", MsgBoxStyle.Critical)
+            End If
+        Catch myIoe As IO.IOException
+            MsgBox("Erro IO:" & myIoe.Message)
+        Catch myerror As Xml.XmlException
+            MsgBox("Erro XML:" & myerror.Message)
+        Catch myEsq As System.Xml.Schema.XmlSchemaValidationException
+            MsgBox("Erro Esquema:" & myEsq.Message)
+        Catch ex As Exception
+            MsgBox("Erro Geral:" & ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Analizar: reads the chosen file back and lists its master-file entries by kind, and its
+    ''' documents or transactions and their amounts against NumberOfEntries, TotalDebit and
+    ''' TotalCredit.
+    ''' </summary>
+    Private Sub btn_analizar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_analizar.Click
+        Dim Auditoria As AuditFile
+        Dim Numero As Integer = 0, Debito As Decimal = 0, Credito As Decimal = 0, Diferencas As Integer
+        IniciarInfo()
+        AddInfo("Analizar " & NomeFile.Text)
+        Try
+            Using Leitor As New IO.StreamReader(NomeFile.Text)
+                Auditoria = New Serialization.XmlSerializer(GetType(AuditFile)).Deserialize(Leitor)
+            End Using
+        Catch ex As Exception
+            MsgBox("Erro de Serialização:" & ex.Message)
+            Return
+        End Try
+        With Auditoria
+            If .MasterFiles IsNot Nothing Then
+                For Each Tipo As Type In {GetType(GeneralLedger), GetType(Customer), GetType(Supplier), GetType(Product), GetType(TaxTable)}
+                    AddInfo(Tipo.Name & ": " & .MasterFiles.Count(Function(o) Tipo.IsInstanceOfType(o)))
+                Next
+            End If
+            If .SourceDocuments IsNot Nothing AndAlso .SourceDocuments.SalesInvoices IsNot Nothing Then
+                With .SourceDocuments.SalesInvoices
+                    For Each Factura As SourceDocumentsSalesInvoicesInvoice In If(.Invoice, {})
+                        Numero += 1
+                        ' Only documents with status N count in the totals.
+                        If Factura.InvoiceStatus = InvoiceStatus.N Then
+                            For Each Linha As SourceDocumentsSalesInvoicesInvoiceLine In If(Factura.Line, {})
+                                If Linha.ItemElementName = ItemChoiceType2.DebitAmount Then Debito += Linha.Item Else Credito += Linha.Item
+                            Next
+                        End If
+                    Next
+                    Diferencas = Comparar("Documentos", Numero, .NumberOfEntries, "0") + Comparar("Débito", Debito, .TotalDebit) + Comparar("Crédito", Credito, .TotalCredit)
+                End With
+            ElseIf .GeneralLedgerEntries IsNot Nothing Then
+                With .GeneralLedgerEntries
+                    For Each Diario As GeneralLedgerEntriesJournal In If(.Journal, {})
+                        For Each Transaccao As GeneralLedgerEntriesJournalTransaction In If(Diario.Transaction, {})
+                            Numero += 1
+                            For Each Linha As GeneralLedgerEntriesJournalTransactionLine In If(Transaccao.Line, {})
+                                If Linha.ItemElementName = ItemChoiceType1.DebitAmount Then Debito += Linha.Item Else Credito += Linha.Item
+                            Next
+                        Next
+                    Next
+                    Diferencas = Comparar("Movimentos", Numero, .NumberOfEntries, "0") + Comparar("Débito", Debito, .TotalDebit) + Comparar("Crédito", Credito, .TotalCredit)
+                End With
+            End If
+        End With
+        If Diferencas = 0 Then
+            MsgBox("Análise concluída sem diferenças.", MsgBoxStyle.OkOnly)
+        Else
+            MsgBox("Análise concluída com " & Diferencas & " diferença(s).", MsgBoxStyle.Critical)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Adds "Nome: found / declared" to Info, marking a difference; returns 1 when they differ.
+    ''' </summary>
+    Private Function Comparar(ByVal Nome As String, ByVal Lido As Decimal, ByVal Declarado As Decimal, Optional ByVal Formato As String = "0.00") As Integer
+        AddInfo(Nome & ": " & Lido.ToString(Formato) & " / " & Declarado.ToString(Formato) & IIf(Lido = Declarado, "", " <- DIFERENÇA"))
+        Return IIf(Lido = Declarado, 0, 1)
+    End Function
+
 End Class
