@@ -20,11 +20,11 @@ Public Class SAFTv3Tests
         Return oForm
     End Function
 
-    ''' <summary>Chooses the period and the file as the user does, clicks Criar Ficheiro and returns the messages shown.</summary>
-    Private Shared Function Criar(ByVal oForm As frmSAFT, ByVal sFile As String, ByVal dInicio As Date, ByVal dFim As Date) As List(Of String)
+    ''' <summary>Chooses 2024, the year of the test rows, and the file as the user does, clicks Criar Ficheiro and returns the messages shown.</summary>
+    Private Shared Function Criar(ByVal oForm As frmSAFT, ByVal sFile As String) As List(Of String)
         File.Delete(sFile)
-        Controlo(Of DateTimePicker)(oForm, "DataInicial").Value = dInicio
-        Controlo(Of DateTimePicker)(oForm, "DataFinal").Value = dFim
+        Controlo(Of DateTimePicker)(oForm, "DataInicial").Value = New Date(2024, 1, 1)
+        Controlo(Of DateTimePicker)(oForm, "DataFinal").Value = New Date(2024, 12, 31)
         Controlo(Of TextBox)(oForm, "NomeFile").Text = sFile
         Controlo(Of Button)(oForm, "btn_Saft").Enabled = True
         Return Mensagens(Sub() Controlo(Of Button)(oForm, "btn_Saft").PerformClick())
@@ -32,7 +32,7 @@ Public Class SAFTv3Tests
 
     Private Shared Function Facturacao(ByVal sLigacao As String, ByVal sFile As String) As List(Of String)
         Using oForm As frmSAFT = Abrir(sLigacao, "FACT")
-            Return Criar(oForm, sFile, New Date(2024, 1, 1), New Date(2024, 12, 31))
+            Return Criar(oForm, sFile)
         End Using
     End Function
 
@@ -137,16 +137,12 @@ Public Class SAFTv3Tests
         Return Mensagens(Sub() Controlo(Of Button)(oForm, sBotao).PerformClick())
     End Function
 
-    Private Shared Function Contabilidade(ByVal oForm As frmSAFT, ByVal sFile As String) As List(Of String)
-        Return Criar(oForm, sFile, New Date(2024, 1, 1), New Date(2024, 12, 31))
-    End Function
-
     <Fact>
     Public Sub WritesTheAccountingFile()
         Dim sFile As String = Path.Combine(Path.GetTempPath(), "SAFT_CTB.xml")
         Using oForm As frmSAFT = Abrir(NovaBase("Contabilidade.sql", "SAFTv3CTB.sql"), "CTB")
             Assert.Equal(New Date(2024, 1, 1), Controlo(Of DateTimePicker)(oForm, "DataInicial").Value.Date)
-            Assert.Equal("Ficheiro SAF-T Gerado com sucesso.", String.Join("|", Contabilidade(oForm, sFile)))
+            Assert.Equal("Ficheiro SAF-T Gerado com sucesso.", String.Join("|", Criar(oForm, sFile)))
             Assert.Contains("Erro(*): Nif da Entidade -> C900", Controlo(Of TextBox)(oForm, "Info").Text)
         End Using
 
@@ -194,7 +190,7 @@ Public Class SAFTv3Tests
     Public Sub VerificarReportsAValidFileAndEachErrorOfAnEditedOne()
         Dim sFile As String = Path.Combine(Path.GetTempPath(), "SAFT_Verificar.xml")
         Using oForm As frmSAFT = Abrir(NovaBase("Contabilidade.sql", "SAFTv3CTB.sql"), "CTB")
-            Contabilidade(oForm, sFile)
+            Criar(oForm, sFile)
             Assert.Equal("Ficheiro SAF-T válido.", String.Join("|", Clicar(oForm, "btn_validar", sFile)))
             Assert.Contains("Ficheiro válido.", Controlo(Of TextBox)(oForm, "Info").Text)
 
@@ -212,7 +208,7 @@ Public Class SAFTv3Tests
         Facturacao(BaseComDocumentos(), sFact)
         Dim sFile As String = Path.Combine(Path.GetTempPath(), "SAFT_AnalizarCTB.xml")
         Using oForm As frmSAFT = Abrir(NovaBase("Contabilidade.sql", "SAFTv3CTB.sql"), "CTB")
-            Contabilidade(oForm, sFile)
+            Criar(oForm, sFile)
             Assert.Equal("Análise concluída sem diferenças.", String.Join("|", Clicar(oForm, "btn_analizar", sFact)))
             Dim sInfo As String = Controlo(Of TextBox)(oForm, "Info").Text
             Assert.Contains("Customer: 3" & vbCrLf & "Supplier: 0" & vbCrLf & "Product: 5" & vbCrLf & "TaxTable: 1", sInfo)

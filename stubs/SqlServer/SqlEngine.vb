@@ -180,32 +180,16 @@ Public Class SqlEngine
 
     ' ---- result types ----
 
-    Private ReadOnly m_TableTypes As New Dictionary(Of String, Dictionary(Of String, String))(StringComparer.OrdinalIgnoreCase)
-
+    ''' <summary>The column's declared type, read afresh so that a table dropped and created again by any session is seen.</summary>
     Private Function DeclaredType(sTable As String, sColumn As String) As String
         If String.IsNullOrEmpty(sTable) OrElse String.IsNullOrEmpty(sColumn) Then Return Nothing
-        Dim cols As Dictionary(Of String, String) = Nothing
-        If Not m_TableTypes.TryGetValue(sTable, cols) Then
-            cols = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-            Using cmd As SqliteCommand = m_Conn.CreateCommand()
-                cmd.CommandText = "SELECT name, type FROM pragma_table_info(@t)"
-                cmd.Parameters.AddWithValue("@t", sTable)
-                Using rd As SqliteDataReader = cmd.ExecuteReader()
-                    While rd.Read()
-                        cols(rd.GetString(0)) = rd.GetString(1)
-                    End While
-                End Using
-            End Using
-            m_TableTypes(sTable) = cols
-        End If
-        Dim sType As String = Nothing
-        cols.TryGetValue(sColumn, sType)
-        Return sType
+        Using cmd As SqliteCommand = m_Conn.CreateCommand()
+            cmd.CommandText = "SELECT type FROM pragma_table_info(@t) WHERE name = @c COLLATE NOCASE"
+            cmd.Parameters.AddWithValue("@t", sTable)
+            cmd.Parameters.AddWithValue("@c", sColumn)
+            Return TryCast(cmd.ExecuteScalar(), String)
+        End Using
     End Function
-
-    Public Sub ForgetTypes()
-        m_TableTypes.Clear()
-    End Sub
 
     Private Function Describe(sName As String, schemaRow As DataRow, rows As List(Of Object()), i As Integer) As ColumnInfo
         Dim col As New ColumnInfo With {.Name = sName}
