@@ -9,6 +9,9 @@ dotnet build tests/Tests.vbproj -nologo -v q
 DATA=$(mktemp -d)
 dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --data "$DATA" > "$DATA/server.log" 2>&1 &
 SERVER=$!
-trap 'kill $SERVER 2>/dev/null; rm -rf "$DATA"' EXIT
-for i in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null && break; sleep 0.2; done
-xvfb-run -a mono tests/bin/Debug/net48/Tests.exe "$@"
+# Xvfb picks a free display itself (-displayfd) and writes its number to the file.
+Xvfb -displayfd 3 -nolisten tcp 3> "$DATA/display" > "$DATA/xvfb.log" 2>&1 &
+XVFB=$!
+trap 'kill $SERVER $XVFB 2>/dev/null; rm -rf "$DATA"' EXIT
+for i in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null && [ -s "$DATA/display" ] && break; sleep 0.2; done
+DISPLAY=:$(cat "$DATA/display") mono tests/bin/Debug/net48/Tests.exe "$@"
