@@ -1,6 +1,6 @@
 #!/bin/bash
 # The project's test command: builds the three parts, the SQL Server stand-in and the tests, starts
-# the stand-in on a fresh data folder, runs the tests under Mono and Xvfb, then stops the stand-in.
+# the stand-in on a fresh data folder, runs the tests under Mono and Xvfb, then stops both.
 set -e
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
