@@ -5,9 +5,9 @@ INSERT INTO TipoDocumento (IdTipoDoc, CodTipoDoc, DesTipoDoc, SaftTipoDoc, DestT
 GO
 INSERT INTO Paises (IdPais, CodPais, ISOPais) VALUES (1, 'ESP', 'ES')
 GO
-INSERT INTO Cliente (IdEntidade, CodEntidade, NomeEntidade, MoraEntidade, LocaEntidade, CPostalEntidade, NCtrEntidade, IdPais, TeleEntidade, EMailEntidade) VALUES
- (1, 'C001', 'Cliente Um', 'Rua Um', 'Porto', '4000-001 Porto', '123 456 789', NULL, '220000000', 'um@cliente.example'),
- (2, 'C002', 'Cliente Dois', 'Calle Dos', 'Vigo', '36201', '', 1, '', '')
+INSERT INTO Cliente (IdEntidade, CodEntidade, NomeEntidade, MoraEntidade, LocaEntidade, CPostalEntidade, NCtrEntidade, IdPais, TeleEntidade, EMailEntidade, ExtIdEntidade) VALUES
+ (1, 'C001', 'Cliente Um', 'Rua Um', 'Porto', '4000-001 Porto', '123 456 789', NULL, '220000000', 'um@cliente.example', 'EXT1'),
+ (2, 'C002', 'Cliente Dois', 'Calle Dos', 'Vigo', '36201', '', 1, '', '', '')
 GO
 INSERT INTO Familia (IdFamilia, DescFamilia) VALUES (1, 'Ferragens')
 GO
@@ -19,9 +19,12 @@ GO
 INSERT INTO TipoLinhaCC (IdTipoCC, CodTipoCC, DescTipoCC, IdGrupoRefCC, SAFTTipoCC, TipoEntidadeCC) VALUES (1, 'JUR', 'Juros de mora', 1, 1, 1), (2, 'CMP', 'Compras', NULL, 0, 2)
 GO
 INSERT INTO Documento (IdTipoDoc, NumDocumento, TxtNumDocumento, IdEntidade, NomeCliente, MoradaCliente, LocalidadeCliente, CpostalCliente, NContribuinteCliente,
- DataEmiDocumento, DataDisp1Documento, Facturado, LocalDescarga, DataDescarga, LocalCarga, DataCarga, SAFT_Assinatura, SAFT_VersaoRSA, SAFT_TxtNo, InsertDate, TotDoc, TotIva) VALUES
- (1, 125, 'FT A/00125', 1, 'Cliente Um', 'Rua Um', 'Porto', '4000-001 Porto', '123 456 789', '2024-03-01', '2024-03-02', 1, 'Porto', '2024-03-02', 'Lisboa', '2024-03-01', 'QUJD', '1', 'FT A/125', '2024-03-01 10:30:00', 36.90, 6.90),
- (2, 7, 'NC A/00007', 1, 'Cliente Um, Sucursal', 'Rua Dois', 'Braga', '4700-001', '987654321', '2024-03-05', '', 1, '', NULL, '', NULL, '', '', '', '2024-03-05 11:00:00', 12.30, 2.30)
+ DataEmiDocumento, DataDisp1Documento, Facturado, LocalDescarga, DataDescarga, LocalCarga, DataCarga, SAFT_Assinatura, SAFT_VersaoRSA, SAFT_TxtNo, InsertDate, TotDoc, TotIva,
+ DataVencDocumento, RefExtDocumento, ObsDoc, MeioExpDocumento, TotIli, TotDesc, Iva1, IncIva1, ValIva1) VALUES
+ (1, 125, 'FT A/00125', 1, 'Cliente Um', 'Rua Um', 'Porto', '4000-001 Porto', '123 456 789', '2024-03-01', '2024-03-02', 1, 'Porto', '2024-03-02', 'Lisboa', '2024-03-01', 'QUJDREVGR0hJSktMTU5PUFFSU1RVVldYWVo=', '1', 'FT A/125', '2024-03-01 10:30:00', 36.90, 6.90,
+ '2024-03-31', 'ENC-77', '', '', 30.00, 0, 23, 30.00, 6.90),
+ (2, 7, 'NC A/00007', 1, 'Cliente Um, Sucursal', 'Rua Dois', 'Braga', '4700-001', '987654321', '2024-03-05', '', 1, '', NULL, '', NULL, '', '', '', '2024-03-05 11:00:00', 12.30, 2.30,
+ '2024-03-05', '', '', '', 10.00, 0, 23, 10.00, 2.30)
 GO
 INSERT INTO LinhaDocumento (IdDocumento, NumLinhaDoc, IdProduto, RefProduto, DesProduto, UnidLinhaDoc, PvpLinhaDoc, IvaLinhaDoc, LiquidoLinhaDoc, QuantLinhaDoc) VALUES
  (1, 1, 1, 'P1', 'Parafuso', 'UN', 2.00, 23, 20.00, 10), (1, 2, 2, 'P2', 'Montagem', 'H', 10.00, 23, 10.00, 1), (1, 3, -1, '', 'Entrega ao domicílio', '', 0, 23, 0, 0),

@@ -80,7 +80,7 @@ Public Class SAFTv3Tests
             Assert.Equal("FT A/125|NC A/7|ND NDC/5", String.Join("|", .Invoice.Select(Function(i) i.InvoiceNo)))
             With .Invoice(0)
                 Assert.Equal(InvoiceType.FT, .InvoiceType)
-                Assert.Equal("QUJD", .Hash)
+                Assert.Equal("QUJDREVGR0hJSktMTU5PUFFSU1RVVldYWVo=", .Hash)
                 Assert.Equal("Porto", .ShipTo(0).DeliveryID)
                 Assert.Equal(3, .Line.Length)
                 Assert.Equal("P:1", .Line(0).ProductCode)
