@@ -106,13 +106,20 @@ Public Class CvLic11Tests
         Dim sLigacao As String = NovaBase(Schema)
         Executar(sLigacao, "INSERT INTO Users (CodUsr, PasswordUsr, NivelUsr, CtrlUsr, NumUsr, Permissoes, ActivoUsr, LivrePwdUsr) VALUES (@p0, @p1, @p2, @p3, @p4, 'SSN', 1, 0)",
                  "ANA", Cifrar("segredo", "ANA" & "K1"), Cifrar("3", "ANA"), "K1", Cifrar("12", "user"))
-        Assert.True(New CvUsersFact(sLigacao).ConverterUsers())
-        Dim sCtrl As String = CStr(Valor(sLigacao, "SELECT Ctrl1Usr FROM Users"))
+        ' a user with no Permissoes is converted too
+        Executar(sLigacao, "INSERT INTO Users (CodUsr, PasswordUsr, NivelUsr, CtrlUsr, NumUsr, Permissoes, ActivoUsr, LivrePwdUsr) VALUES (@p0, @p1, @p2, @p3, @p4, NULL, 1, 0)",
+                 "RUI", Cifrar("chave", "RUI" & "K2"), Cifrar("1", "RUI"), "K2", Cifrar("13", "user"))
+        Dim oUsers As New CvUsersFact(sLigacao)
+        Assert.True(oUsers.ConverterUsers(), oUsers.Mensagem)
+        Dim sCtrl As String = CStr(Valor(sLigacao, "SELECT Ctrl1Usr FROM Users WHERE CodUsr = 'ANA'"))
         Dim c7 As New clsCriptar7
-        Assert.True(c7.DoDescryptar(CStr(Valor(sLigacao, "SELECT Pwd1Usr FROM Users")), "ANA" & sCtrl))
+        Assert.True(c7.DoDescryptar(CStr(Valor(sLigacao, "SELECT Pwd1Usr FROM Users WHERE CodUsr = 'ANA'")), "ANA" & sCtrl))
         Assert.Equal("segredo", c7.Texto)
-        Assert.True(c7.DoDescryptar(CStr(Valor(sLigacao, "SELECT Nivel1Usr FROM Users")), "ANA"))
+        Assert.True(c7.DoDescryptar(CStr(Valor(sLigacao, "SELECT Nivel1Usr FROM Users WHERE CodUsr = 'ANA'")), "ANA"))
         Assert.Equal("3", c7.Texto)
+        sCtrl = CStr(Valor(sLigacao, "SELECT Ctrl1Usr FROM Users WHERE CodUsr = 'RUI'"))
+        Assert.True(c7.DoDescryptar(CStr(Valor(sLigacao, "SELECT Pwd1Usr FROM Users WHERE CodUsr = 'RUI'")), "RUI" & sCtrl))
+        Assert.Equal("chave", c7.Texto)
     End Sub
 
     <Fact>

@@ -98,12 +98,12 @@ Namespace Cyraren.Classes
                 End With
                 Resp = True
                 While Reader.Read
-                    sCod = Trim("" & Reader.GetString(Reader.GetOrdinal("CodUsr")))
-                    sPWd = Trim("" & Reader.GetString(Reader.GetOrdinal("PasswordUsr")))
-                    Nivel = Trim("" & Reader.GetString(Reader.GetOrdinal("NivelUsr")))
-                    Ctrls = Trim("" & Reader.GetString(Reader.GetOrdinal("CtrlUsr")))
-                    Num1 = Trim("" & Reader.GetString(Reader.GetOrdinal("NumUsr")))
-                    sPermissoes = Trim("" & Reader.GetString(Reader.GetOrdinal("Permissoes")))
+                    sCod = Trim("" & Reader.GetValue(Reader.GetOrdinal("CodUsr")))
+                    sPWd = Trim("" & Reader.GetValue(Reader.GetOrdinal("PasswordUsr")))
+                    Nivel = Trim("" & Reader.GetValue(Reader.GetOrdinal("NivelUsr")))
+                    Ctrls = Trim("" & Reader.GetValue(Reader.GetOrdinal("CtrlUsr")))
+                    Num1 = Trim("" & Reader.GetValue(Reader.GetOrdinal("NumUsr")))
+                    sPermissoes = Trim("" & Reader.GetValue(Reader.GetOrdinal("Permissoes")))
                     nAct = CInt(Reader.GetValue(Reader.GetOrdinal("ActivoUsr")))
                     nLivr = CInt(Reader.GetValue(Reader.GetOrdinal("LivrePwdUsr")))
                     PwdUtil = nAct.ToString("0") & nLivr.ToString("0") & sPermissoes
@@ -181,6 +181,7 @@ Namespace Cyraren.Classes
                     End With
                 Next
             Catch ex As Exception
+                If Reader IsNot Nothing Then Reader.Close()
                 m_Erro = True
                 m_Mensagem = "Converter:" & ex.Message
                 Return False
