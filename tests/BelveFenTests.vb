@@ -110,6 +110,16 @@ Public Class BelveFenTests
         ' Both lines carry product 1: the second line's reference is the one kept.
         Assert.Equal(1, CInt(Valor(sLigacao, "SELECT COUNT(*) FROM ProdutoCliente")))
         Assert.Equal("VR-2", CStr(Valor(sLigacao, "SELECT RefProdCliente FROM ProdutoCliente WHERE IdCliente = 1 AND IdProduto = 1")))
+
+        ' A customer without an address and a type without a digit count (8 by default).
+        Executar(sLigacao, "UPDATE Cliente SET MoraEntidade = NULL")
+        Executar(sLigacao, "UPDATE TipoDocumento SET NDigNumDoc = NULL")
+        Using oConn = Abrir(sLigacao)
+            Dim oEnc As New ClsDocEnc(oConn, "FT") With {.RefExterna = "", .Observacoes = "", .CodEntrega = ""}
+            Assert.True(oEnc.GeraDocumento("C001", "A1", Grelha({"1", "P1", "Parafuso", "1", "2", "23", "UN", "", ""})), oEnc.Mensagem)
+            Assert.Equal("FT A/00000127", oEnc.TxtNumero)
+        End Using
+        Assert.Equal("", CStr(Valor(sLigacao, "SELECT MoradaCliente FROM Documento WHERE TxtNumDocumento = 'FT A/00000127'")))
     End Sub
 
     <Fact>
@@ -123,6 +133,27 @@ Public Class BelveFenTests
         End Using
         Assert.Equal(2, CInt(Valor(sLigacao, "SELECT COUNT(*) FROM Documento")))
         Assert.Equal(125, CInt(Valor(sLigacao, "SELECT NumUltDoc FROM TipoDocumento WHERE IdTipoDoc = 1")))
+    End Sub
+
+    <Fact>
+    Public Sub GetDocumentoRefusesARowThatDoesNotReadAndTheConnectionStaysUsable()
+        Dim sLigacao As String = BaseComFactura()
+        Executar(sLigacao, "INSERT INTO Documento (IdTipoDoc, NumDocumento, TxtNumDocumento, IdEntidade) VALUES (1, 126, NULL, 1)")
+        Using oConn = Abrir(sLigacao)
+            Dim oExp As New ClsDocExp(oConn, "NOSSO1")
+            Assert.False(oExp.GetDocumento(3))
+            Assert.True(oExp.GetDocumento(1), oExp.Mensagem)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReadFileRefusesACapitalThatIsNoNumber()
+        Dim sPasta As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(sPasta)
+        File.WriteAllText(Path.Combine(sPasta, "Empresa.txt"), "01=Empresa" & vbCrLf & "08=muito")
+        Dim oRead As New ClsRead(sPasta, "Empresa")
+        Assert.False(oRead.ReadFile())
+        Assert.Contains("EMPRESA", oRead.Mensagem)
     End Sub
 
     <Fact>

@@ -308,8 +308,9 @@ Public Class ClsDocEnc
                     'Tipo doc/FormatoNumero
                     m_LastNumero = CInt(oReader.GetValue(oReader.GetOrdinal("NumUltDoc")))
                     m_DocTipoID = CInt(oReader.GetValue(oReader.GetOrdinal("IdTipoDoc")))
-                    szDoc = CStr(oReader.GetValue(oReader.GetOrdinal("DescEmiDoc")))
-                    nDigitos = CInt(oReader.GetValue(oReader.GetOrdinal("NDigNumDoc")))
+                    szDoc = "" & oReader.GetValue(oReader.GetOrdinal("DescEmiDoc"))
+                    ' A NULL digit count reads as 0 and takes the 8-digit default below.
+                    nDigitos = CInt(Val("" & oReader.GetValue(oReader.GetOrdinal("NDigNumDoc"))))
                 Else
                     Retorno = False
                     m_Messagem = "Tipo de Documento não existe"
@@ -371,12 +372,12 @@ Public Class ClsDocEnc
             Try
                 If oReader.Read Then
                     m_Entidade.ID = CInt(oReader.GetValue(oReader.GetOrdinal("IdEntidade")))
-                    m_Entidade.Codigo = CStr(oReader.GetValue(oReader.GetOrdinal("CodEntidade")))
-                    m_Entidade.Nome = CStr(oReader.GetValue(oReader.GetOrdinal("NomeEntidade")))
-                    m_Entidade.Morada = CStr(oReader.GetValue(oReader.GetOrdinal("MoraEntidade")))
-                    m_Entidade.Localidade = CStr(oReader.GetValue(oReader.GetOrdinal("LocaEntidade")))
-                    m_Entidade.CPostal = CStr(oReader.GetValue(oReader.GetOrdinal("CPostalEntidade")))
-                    m_Entidade.NIF = CStr(oReader.GetValue(oReader.GetOrdinal("NCtrEntidade")))
+                    m_Entidade.Codigo = "" & oReader.GetValue(oReader.GetOrdinal("CodEntidade"))
+                    m_Entidade.Nome = "" & oReader.GetValue(oReader.GetOrdinal("NomeEntidade"))
+                    m_Entidade.Morada = "" & oReader.GetValue(oReader.GetOrdinal("MoraEntidade"))
+                    m_Entidade.Localidade = "" & oReader.GetValue(oReader.GetOrdinal("LocaEntidade"))
+                    m_Entidade.CPostal = "" & oReader.GetValue(oReader.GetOrdinal("CPostalEntidade"))
+                    m_Entidade.NIF = "" & oReader.GetValue(oReader.GetOrdinal("NCtrEntidade"))
                 Else
                     Retorno = False
                     m_Messagem = "Cliente não existe"
@@ -472,9 +473,10 @@ Public Class ClsDocEnc
                         .Designacao = m_DesigP
                         .Unidade = "" & oReader.GetValue(oReader.GetOrdinal("UnidProduto"))
                         .UnidadeLinear = "" & oReader.GetValue(oReader.GetOrdinal("DescUniLinProduto"))
-                        ' TemULinear is true only when UnidLinProduto is exactly 1.
-                        .TemULinear = (CInt(oReader.GetValue(oReader.GetOrdinal("UnidLinProduto"))) = 1)
-                        .ULMedia = CDec(oReader.GetValue(oReader.GetOrdinal("DimXProduto")))
+                        ' TemULinear is true only when UnidLinProduto is exactly 1; a NULL flag or
+                        ' dimension reads as no linear unit.
+                        .TemULinear = (CInt(Val("" & oReader.GetValue(oReader.GetOrdinal("UnidLinProduto")))) = 1)
+                        .ULMedia = CDec(If(oReader.IsDBNull(oReader.GetOrdinal("DimXProduto")), 0, oReader.GetValue(oReader.GetOrdinal("DimXProduto"))))
                     End With
                     '
                 Else

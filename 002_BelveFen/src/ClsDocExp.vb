@@ -123,10 +123,12 @@ Public Class ClsDocExp
             Catch ed As DataException
                 bOK = False
                 m_Messagem = "Dados Documento(D):" & ed.Message
+                dr.Close()
 
             Catch ex As Exception
                 bOK = False
                 m_Messagem = "Dados Documento(G):" & ex.Message
+                dr.Close()
 
             End Try
         End If
@@ -544,7 +546,8 @@ Public Class ClsDocExp
 
                     With oDoc.InvoiceIdentities(iPos).InvoiceIDReference(0)
                         .InvoiceIDRefType = "NIF"
-                        ' The billing NIF gets the same space and dot removal as the supplier's.
+                        ' The billing and buyer NIFs get the same space and dot removal as the
+                        ' supplier's.
                         .Value = "" & dr.GetValue(dr.GetOrdinal("NContribuinteCliente"))
                         .Value = .Value.Replace(" ", "")
                         .Value = .Value.Replace(".", "")
@@ -575,6 +578,8 @@ Public Class ClsDocExp
                     With oDoc.InvoiceIdentities(iPos).InvoiceIDReference(0)
                         .InvoiceIDRefType = "NIF"
                         .Value = "" & dr.GetValue(dr.GetOrdinal("NContribuinteCliente"))
+                        .Value = .Value.Replace(" ", "")
+                        .Value = .Value.Replace(".", "")
 
                     End With
 
@@ -831,6 +836,8 @@ Public Class ClsDocExp
                     m_DocID = -1
                     bOK = False
                     m_Messagem = "Documento não existe"
+                    dr.Close()
+                    Return bOK
                 End If
                 ' The first reader must be closed before cmd runs the item query. A connection
                 ' allows only one open reader on it at a time unless multiple active result sets

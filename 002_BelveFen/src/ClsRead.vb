@@ -105,7 +105,7 @@ Public Class ClsRead
         Dim RetErr As String = ""
         Dim RetVal As Boolean = True
 
-        Dim myFStream As FileStream
+        Dim myFStream As FileStream = Nothing
         Dim myStreamR As StreamReader
         Dim decChr As Char
         Dim decPonto As Decimal = 1.5D
@@ -152,8 +152,8 @@ Public Class ClsRead
                             Else
                                 [cStr] = [cStr].Replace(".", ",")
                             End If
-                            ' An empty or non-numeric value makes CDec throw, and the IOException
-                            ' handler below does not catch it.
+                            ' An empty or non-numeric value makes CDec throw; the handler below
+                            ' returns False with the message.
                             m_CSocial = CDec("" & [cStr].Trim)
                         Case "09"   'Ano da contabilidade
                             m_AnoCTB = CInt([cStr].Trim)
@@ -162,7 +162,8 @@ Public Class ClsRead
             End While
 
             myFStream.Close()
-        Catch ioEx As IO.IOException
+        Catch ioEx As Exception
+            If myFStream IsNot Nothing Then myFStream.Close()
             m_Mensagem = "ERRO AO LER DADOS EMPRESA.txt >" & ioEx.Message
             RetVal = False
         End Try

@@ -51,7 +51,7 @@ Public Class GetNotas
             m_City = aLinha(2)
             m_CPostal = aLinha(3)
             ' Example: "1000-001 Lisboa" with city "Lisboa" gives "1000-001".
-            m_CPostal = m_CPostal.Replace(m_City, "")
+            If m_City.Length > 0 Then m_CPostal = m_CPostal.Replace(m_City, "")
             m_CPostal = m_CPostal.Replace(" ", "")
         Catch expt As Exception
         End Try

@@ -37,7 +37,7 @@ Public Class MyYetInvoice
 
         Dim Serializer As New XmlSerializer(GetType(Invoice))
 
-        Dim Reader As TextReader
+        Dim Reader As TextReader = Nothing
 
         Try
             Reader = New StreamReader(FullNameXml)
@@ -52,6 +52,8 @@ Public Class MyYetInvoice
         Catch Expt As Exception
             m_Mensagem = "Erro Geral:" & Expt.Message
             bRet = False
+        Finally
+            If Reader IsNot Nothing Then Reader.Close()
         End Try
         Return bRet
     End Function
@@ -60,7 +62,7 @@ Public Class MyYetInvoice
         Dim bRet As Boolean = True
 
         Dim Serializer As New XmlSerializer(GetType(Invoice))
-        Dim rcwrite As IO.StreamWriter
+        Dim rcwrite As IO.StreamWriter = Nothing
         Dim oEnc As System.Text.Encoding
 
         ' Code page 28591 is ISO-8859-1; characters outside it are written as "?".
@@ -80,6 +82,8 @@ Public Class MyYetInvoice
         Catch Expt As Exception
             m_Mensagem = "Erro Geral:" & Expt.Message
             bRet = False
+        Finally
+            If rcwrite IsNot Nothing Then rcwrite.Close()
         End Try
 
         Return bRet

@@ -28,8 +28,8 @@ Public Class MyYetOrder
     End Property
 
     ''' <summary>
-    ''' Nothing here is caught: open and parse errors reach the caller, any return is True, and
-    ''' Mensagem is never set by this method.
+    ''' Nothing here is caught: open and parse errors reach the caller, after the file is closed;
+    ''' any return is True, and Mensagem is never set by this method.
     ''' </summary>
     Public Function ReadXML(ByVal FullNameXml As String) As Boolean
         Dim bRet As Boolean = True
@@ -39,8 +39,11 @@ Public Class MyYetOrder
         Dim Reader As TextReader
 
         Reader = New StreamReader(FullNameXml)
-        m_dados = DirectCast(Serializer.Deserialize(Reader), Order)
-        Reader.Close()
+        Try
+            m_dados = DirectCast(Serializer.Deserialize(Reader), Order)
+        Finally
+            Reader.Close()
+        End Try
 
 
         Return bRet
@@ -50,7 +53,7 @@ Public Class MyYetOrder
         Dim bRet As Boolean = True
 
         Dim Serializer As New XmlSerializer(GetType(Order))
-        Dim rcwrite As StreamWriter
+        Dim rcwrite As StreamWriter = Nothing
 
         Try
             ' No encoding is given, so the file is UTF-8, unlike the Latin-1 invoice writer; an
@@ -67,6 +70,8 @@ Public Class MyYetOrder
         Catch Expt As Exception
             m_Mensagem = "Erro Geral:" & Expt.Message
             bRet = False
+        Finally
+            If rcwrite IsNot Nothing Then rcwrite.Close()
         End Try
 
         Return bRet

@@ -89,6 +89,10 @@ Public Class frmDoc
 
     End Sub
 
+    Private Sub frmDoc_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        If AdoCn IsNot Nothing Then AdoCn.Close()
+    End Sub
+
     Private Sub bt_Close_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_Close.Click
         Me.Close()
     End Sub
