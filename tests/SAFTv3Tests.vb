@@ -9,8 +9,8 @@ Public Class SAFTv3Tests
     End Function
 
     ''' <summary>Opens frmSAFT as its start does and waits for its load timer to read the company and the types.</summary>
-    Private Shared Function Abrir(ByVal sLigacao As String, ByVal sCodSAFT As String) As frmSAFT
-        Dim oForm As New frmSAFT(sLigacao, sCodSAFT, "Empresa")
+    Private Shared Function Abrir(ByVal sLigacao As String, ByVal sCodSAFT As String, Optional ByVal sControlo As String = "Empresa") As frmSAFT
+        Dim oForm As New frmSAFT(sLigacao, sCodSAFT, sControlo)
         oForm.Show()
         Dim dFim As Date = Now.AddSeconds(20)
         While Not Controlo(Of Button)(oForm, "btn_Close").Enabled AndAlso Now < dFim
@@ -108,6 +108,27 @@ Public Class SAFTv3Tests
     End Sub
 
     <Fact>
+    Public Sub AShortPostalCodeAConsumerTaxIdAndAnUnnamedLineTypeAreExported()
+        Dim sPasta As String = AppDomain.CurrentDomain.BaseDirectory
+        File.WriteAllText(Path.Combine(sPasta, "Curta.txt"), File.ReadAllText(Path.Combine(sPasta, "Empresa.txt")).Replace("04=1000-100 Lisboa", "04=1000"))
+        Dim sLigacao As String = BaseComDocumentos()
+        Executar(sLigacao, "UPDATE CCorrente SET NCtrEntidade = 'Consumidor final' WHERE IdEntidade = 2")
+        Executar(sLigacao, "UPDATE TipoLinhaCC SET DescTipoCC = NULL WHERE IdTipoCC = 1")
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "SAFT_Curta.xml")
+        Using oForm As frmSAFT = Abrir(sLigacao, "FACT", "Curta")
+            Assert.Equal("Ficheiro SAF-T Gerado com sucesso.", String.Join("|", Criar(oForm, sFile)))
+        End Using
+        Dim oFile As AuditFile
+        Using oReader As New StreamReader(sFile)
+            oFile = DirectCast(New XmlSerializer(GetType(AuditFile)).Deserialize(oReader), AuditFile)
+        End Using
+        Assert.Equal("1000", oFile.Header.CompanyAddress.PostalCode)
+        Assert.Equal("#Não preenchida#", oFile.MasterFiles.OfType(Of Product).Single(Function(p) p.ProductCode = "R:1").ProductDescription)
+        ' Both tax ids stand for a final consumer: the entry keeps its client.
+        Assert.Equal("2", oFile.SourceDocuments.SalesInvoices.Invoice(2).CustomerID)
+    End Sub
+
+    <Fact>
     Public Sub AnOpenDocumentCancelsTheExport()
         Dim sLigacao As String = BaseComDocumentos()
         Executar(sLigacao, "UPDATE Documento SET Facturado = 0 WHERE IdDocumento = 2")
@@ -121,13 +142,44 @@ Public Class SAFTv3Tests
         Dim sFile As String = Path.Combine(Path.GetTempPath(), "SAFT_Erro.xml")
         Dim sLigacao As String = BaseComDocumentos()
         Executar(sLigacao, "UPDATE TipoDocumento SET TipoCCDoc = 2 WHERE IdTipoDoc = 2")
-        Assert.Contains("(NC) tem o tipo de conta corrente 2, que não é de crédito.", String.Join("|", Facturacao(sLigacao, sFile)))
-        Assert.False(File.Exists(sFile))
+        Using oForm As frmSAFT = Abrir(sLigacao, "FACT")
+            Assert.Contains("(NC) tem o tipo de conta corrente 2, que não é de crédito.", String.Join("|", Criar(oForm, sFile)))
+            Assert.False(File.Exists(sFile))
+            ' Once put right, the same screen writes the file.
+            Executar(sLigacao, "UPDATE TipoDocumento SET TipoCCDoc = 1 WHERE IdTipoDoc = 2")
+            Assert.Equal("Ficheiro SAF-T Gerado com sucesso.", String.Join("|", Criar(oForm, sFile)))
+        End Using
 
         sLigacao = BaseComDocumentos()
         Executar(sLigacao, "UPDATE LinhaCCorrente SET ValorLinhaCC = 100")
-        Assert.Equal("O Documento ND NDC/5 Tem valores de IVA e documento incoerentes.", String.Join("|", Facturacao(sLigacao, sFile)))
-        Assert.False(File.Exists(sFile))
+        Using oForm As frmSAFT = Abrir(sLigacao, "FACT")
+            Assert.Equal("O Documento ND NDC/5 Tem valores de IVA e documento incoerentes.", String.Join("|", Criar(oForm, sFile)))
+            Assert.False(File.Exists(sFile))
+            Executar(sLigacao, "UPDATE LinhaCCorrente SET ValorLinhaCC = 123")
+            Assert.Equal("Ficheiro SAF-T Gerado com sucesso.", String.Join("|", Criar(oForm, sFile)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnAccountWithoutOpeningBalanceIsExportedAndAnEntityWithoutTypeStopsOnlyItsPass()
+        Dim sLigacao As String = NovaBase("Contabilidade.sql", "SAFTv3CTB.sql")
+        Executar(sLigacao, "UPDATE Conta SET DebConta0 = NULL WHERE CodConta = '1111'")
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "SAFT_CTBNulos.xml")
+        Using oForm As frmSAFT = Abrir(sLigacao, "CTB")
+            Assert.Equal("Ficheiro SAF-T Gerado com sucesso.", String.Join("|", Criar(oForm, sFile)))
+            Dim oContas As GeneralLedger()
+            Using oReader As New StreamReader(sFile)
+                oContas = DirectCast(New XmlSerializer(GetType(AuditFile)).Deserialize(oReader), AuditFile).MasterFiles.OfType(Of GeneralLedger).ToArray()
+            End Using
+            Assert.Equal(6, oContas.Length)
+            Assert.Equal(0D, oContas(0).OpeningDebitBalance)
+
+            ' The entity pass fails alone: the account pass still reads the accounts.
+            Executar(sLigacao, "UPDATE Entidade SET TipoEnt = NULL WHERE CodEnt = 'C900'")
+            Dim textos As List(Of String) = Criar(oForm, sFile)
+            Assert.Equal(1, textos.Count)
+            Assert.Contains("Erro GERAL nas Entidades:", textos(0))
+        End Using
     End Sub
 
     ''' <summary>Sets the file and clicks Verificar or Analizar; returns the messages shown.</summary>

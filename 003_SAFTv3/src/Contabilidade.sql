@@ -6,11 +6,11 @@ CREATE TABLE TipoDocumento (
 GO
 CREATE TABLE Conta (
     IdConta int NOT NULL PRIMARY KEY, CodConta nvarchar(20) NOT NULL, DescConta nvarchar(100) NULL,
-    DebConta0 decimal(15,2) NOT NULL DEFAULT 0, CreConta0 decimal(15,2) NOT NULL DEFAULT 0,
+    DebConta0 decimal(15,2) NULL DEFAULT 0, CreConta0 decimal(15,2) NULL DEFAULT 0,
     SAFTConta int NOT NULL DEFAULT 0, PaisConta nvarchar(50) NULL, NCTRConta nvarchar(20) NULL, LigaConta int NOT NULL DEFAULT 0)
 GO
 CREATE TABLE Entidade (
-    IdEnt int NOT NULL PRIMARY KEY, CodEnt nvarchar(20) NOT NULL, TipoEnt int NOT NULL, NomeEnt nvarchar(50) NULL,
+    IdEnt int NOT NULL PRIMARY KEY, CodEnt nvarchar(20) NOT NULL, TipoEnt int NULL, NomeEnt nvarchar(50) NULL,
     MoraEnt nvarchar(50) NULL, LocaEnt nvarchar(50) NULL, CPostalEnt nvarchar(50) NULL, NIFEnt nvarchar(20) NULL,
     PaisEnt nvarchar(50) NULL, WebEnt nvarchar(100) NULL, EmailEnt nvarchar(100) NULL, Registo nvarchar(10) NULL)
 GO

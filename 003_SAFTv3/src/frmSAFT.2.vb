@@ -200,6 +200,7 @@ Partial Public Class frmSAFT
             mRead.Close()
 
         Catch ex As Exception
+            If mRead IsNot Nothing Then mRead.Close()
             lblEmpresa.Text = lblEmpresa.Text & vbCrLf & "ERRO: " & ex.Message
         End Try
 
@@ -260,6 +261,7 @@ Partial Public Class frmSAFT
             mRead.Close()
 
         Catch ex As Exception
+            If mRead IsNot Nothing Then mRead.Close()
             lblEmpresa.Text = lblEmpresa.Text & vbCrLf & "ERRO: " & ex.Message
         End Try
     End Sub
@@ -280,6 +282,7 @@ Partial Public Class frmSAFT
                 mXmlStw.Close()
             Catch myIoe As IO.IOException
                 MsgBox("Erro IO:" & myIoe.Message)
+                mXmlStw.Close()
                 Value = False
             Catch myerror As Xml.XmlException
                 MsgBox("Erro XML:" & myerror.Message)
@@ -397,9 +400,9 @@ Partial Public Class frmSAFT
                     .Country = dados.Pais
                     .City = dados.Cidade
                     .AddressDetail = dados.Morada
-                    ' Keeps the first 8 characters, so "1000-001 Lisboa" becomes "1000-001".
-                    ' CPostal must hold at least 8 characters.
-                    .PostalCode = dados.CPostal.Substring(0, 8)
+                    ' Keeps the first 8 characters, so "1000-001 Lisboa" becomes "1000-001"; a
+                    ' shorter CPostal is kept whole.
+                    .PostalCode = Strings.Left(dados.CPostal, 8)
                     ' The file always carries PT as the country, whatever dados.Pais holds.
                     .Country = "PT"
                 End With

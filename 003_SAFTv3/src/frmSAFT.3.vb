@@ -99,7 +99,7 @@ Partial Public Class frmSAFT
 
                 End With
 
-                ReDim Preserve Item(Item.Length + 1)
+                ReDim Preserve Item(Item.Length)
                 Item(Item.Length - 1) = Produt
 
             Loop
@@ -117,7 +117,7 @@ Partial Public Class frmSAFT
                 .ProductNumberCode = "P:-1"
                 .ProductType = SAFTv3.ProductType.O
             End With
-            ReDim Preserve Item(Item.Length + 1)
+            ReDim Preserve Item(Item.Length)
             Item(Item.Length - 1) = Produt
 
 
@@ -145,11 +145,11 @@ Partial Public Class frmSAFT
 
                 With Produt
                     .ProductCode = "R:" & CInt(SQLReader.GetValue(SQLReader.GetOrdinal("IdTipoCC"))).ToString
-                    .ProductDescription = CStr(SQLReader.GetValue(SQLReader.GetOrdinal("DescTipoCC")))
+                    .ProductDescription = "" & SQLReader.GetValue(SQLReader.GetOrdinal("DescTipoCC"))
                     .ProductGroup = CStr(SQLReader.GetValue(SQLReader.GetOrdinal("Grupo")))
 
                     ' The number code is CodTipoCC itself, not a barcode.
-                    .ProductNumberCode = CStr(SQLReader.GetValue(SQLReader.GetOrdinal("EAN")))
+                    .ProductNumberCode = "" & SQLReader.GetValue(SQLReader.GetOrdinal("EAN"))
 
                     Dim SaftTipo = CStr(SQLReader.GetValue(SQLReader.GetOrdinal("SAFT"))).ToUpper
 
@@ -167,7 +167,7 @@ Partial Public Class frmSAFT
 
                 End With
 
-                ReDim Preserve Item(Item.Length + 1)
+                ReDim Preserve Item(Item.Length)
                 Item(Item.Length - 1) = Produt
 
             Loop
@@ -184,7 +184,7 @@ Partial Public Class frmSAFT
                 .ProductNumberCode = "R:-1"
                 .ProductType = SAFTv3.ProductType.O
             End With
-            ReDim Preserve Item(Item.Length + 1)
+            ReDim Preserve Item(Item.Length)
             Item(Item.Length - 1) = Produt
 
 
@@ -205,6 +205,8 @@ Partial Public Class frmSAFT
             PreencherProdutos = False
             MsgBox("Erro em Produtos:" & Ex.Message)
 
+        Finally
+            If SQLReader IsNot Nothing Then SQLReader.Close()
         End Try
 
         ' The bar is reset after success or a caught error. The early return on a failed count
@@ -339,7 +341,7 @@ Partial Public Class frmSAFT
                     .SelfBillingIndicator = "0"
                 End With
 
-                ReDim Preserve Item(Item.Length + 1)
+                ReDim Preserve Item(Item.Length)
                 Item(Item.Length - 1) = Cust
 
             Loop
@@ -361,6 +363,8 @@ Partial Public Class frmSAFT
             PreencherClientes = False
             MsgBox("Erro em Clientes:" & Ex.Message)
 
+        Finally
+            If SQLReader IsNot Nothing Then SQLReader.Close()
         End Try
 
         BarraV.Value = 0

@@ -165,16 +165,16 @@ Partial Public Class frmSAFT
 
                         NIFDFT = "" & dr.GetValue(dr.GetOrdinal("NIFD"))
 
-                        ' A blank tax ID, or one containing CONS, CF, CS or a run of underscores
-                        ' after its first character, is replaced with the fixed value 999999990.
+                        ' A blank tax ID, or one containing CONS, CF, CS or a run of underscores,
+                        ' is replaced with the fixed value 999999990.
                         ' Both sides are normalised the same way, so two such IDs compare equal
                         ' and need no one-off customer.
-                        If (NIFDFT.Trim.Length = 0) Or (NIFDFT.ToUpper.IndexOf("CONS") > 0) Or (NIFDFT.ToUpper.IndexOf("_____") > 0) Or NIFDFT.ToUpper.IndexOf("CF") > 0 Or NIFDFT.ToUpper.IndexOf("CS") > 0 Then
+                        If (NIFDFT.Trim.Length = 0) Or (NIFDFT.ToUpper.IndexOf("CONS") >= 0) Or (NIFDFT.ToUpper.IndexOf("_____") >= 0) Or NIFDFT.ToUpper.IndexOf("CF") >= 0 Or NIFDFT.ToUpper.IndexOf("CS") >= 0 Then
                             NIFDFT = "999999990"
                         End If
 
                         NIFEFT = "" & dr.GetValue(dr.GetOrdinal("NIFE"))
-                        If (NIFEFT.Trim.Length = 0) Or (NIFEFT.ToUpper.IndexOf("CONS") > 0) Or (NIFEFT.ToUpper.IndexOf("_____") > 0) Or NIFEFT.ToUpper.IndexOf("CF") > 0 Or NIFEFT.ToUpper.IndexOf("CS") > 0 Then
+                        If (NIFEFT.Trim.Length = 0) Or (NIFEFT.ToUpper.IndexOf("CONS") >= 0) Or (NIFEFT.ToUpper.IndexOf("_____") >= 0) Or NIFEFT.ToUpper.IndexOf("CF") >= 0 Or NIFEFT.ToUpper.IndexOf("CS") >= 0 Then
                             NIFEFT = "999999990"
                         End If
 
@@ -395,7 +395,7 @@ Partial Public Class frmSAFT
             dr.Close()
 
             With BarraV
-                .Maximum = .Maximum + ListaTiposDoc.Count + 10
+                .Maximum = .Maximum + ListaTiposDoc_CC.Count + 10
             End With
 
             NumDocCC = 0
@@ -448,12 +448,12 @@ Partial Public Class frmSAFT
                         SAFTTipoDocFT = "" & dr.GetValue(dr.GetOrdinal("SAFT"))
 
                         NIFDFT = "" & dr.GetValue(dr.GetOrdinal("NIFD"))
-                        If (NIFDFT.Trim.Length = 0) Or (NIFDFT.ToUpper.IndexOf("CONS") > 0) Or (NIFDFT.ToUpper.IndexOf("_____") > 0) Or NIFDFT.ToUpper.IndexOf("CF") > 0 Or NIFDFT.ToUpper.IndexOf("CS") > 0 Then
+                        If (NIFDFT.Trim.Length = 0) Or (NIFDFT.ToUpper.IndexOf("CONS") >= 0) Or (NIFDFT.ToUpper.IndexOf("_____") >= 0) Or NIFDFT.ToUpper.IndexOf("CF") >= 0 Or NIFDFT.ToUpper.IndexOf("CS") >= 0 Then
                             NIFDFT = "999999990"
                         End If
 
                         NIFEFT = "" & dr.GetValue(dr.GetOrdinal("NIFE"))
-                        If (NIFEFT.Trim.Length = 0) Or (NIFEFT.ToUpper.IndexOf("CONS") > 0) Or (NIFEFT.ToUpper.IndexOf("_____") > 0) Or NIFEFT.ToUpper.IndexOf("CF") > 0 Or NIFEFT.ToUpper.IndexOf("CS") > 0 Then
+                        If (NIFEFT.Trim.Length = 0) Or (NIFEFT.ToUpper.IndexOf("CONS") >= 0) Or (NIFEFT.ToUpper.IndexOf("_____") >= 0) Or NIFEFT.ToUpper.IndexOf("CF") >= 0 Or NIFEFT.ToUpper.IndexOf("CS") >= 0 Then
                             NIFEFT = "999999990"
                         End If
 
@@ -621,6 +621,8 @@ Partial Public Class frmSAFT
         Catch ex As Exception
             PreencherDocumentos = False
             MsgBox("Erro em Documento(" & NumeroDOC & "):" & ex.Message)
+        Finally
+            If dr IsNot Nothing Then dr.Close()
         End Try
 
     End Function

@@ -137,6 +137,8 @@ Partial Public Class frmSAFT
         Catch myException As System.Exception
             blnSucesso = False
             MsgBox("Erro em Movimentos:" & myException.Message)
+        Finally
+            If dtbLinhaSaft IsNot Nothing Then dtbLinhaSaft.Close()
         End Try
 
         Return blnSucesso

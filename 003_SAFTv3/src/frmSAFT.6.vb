@@ -85,6 +85,7 @@ Partial Public Class frmSAFT
         Comando.Execute(SQLCmd)
         If Comando.Falhou Then
             MsgBox("FALHA CRIAR TABELA DE ENTIDADES:" + Comando.Mensagem)
+            ConnectionSAFT.Close()
             Return False
         End If
 
@@ -98,6 +99,7 @@ Partial Public Class frmSAFT
         Comando.Execute(SQLCmd)
         If Comando.Falhou Then
             MsgBox("FALHA AO INDEXAR TABELA DE ENTIDADES:" + Comando.Mensagem)
+            ConnectionSAFT.Close()
             Return False
         End If
 
@@ -107,6 +109,7 @@ Partial Public Class frmSAFT
 
         If Comando.Falhou Then
             MsgBox("FALHA AO GERAR CONTAR Nº DE ENTIDADES:" + Comando.Mensagem)
+            ConnectionSAFT.Close()
             Return False
         End If
 
@@ -232,6 +235,7 @@ Partial Public Class frmSAFT
                     If Comando.Falhou Then
                         MsgBox("FALHA AO INSERIR ENTIDADES:" + Comando.Mensagem)
                         Reader.Close()
+                        ConnectionSAFT.Close()
                         Return False
                     End If
 
@@ -252,6 +256,8 @@ Partial Public Class frmSAFT
             SucessoTotal = False
             MsgBox("Erro GERAL nas Entidades:" + ex.Message)
 
+        Finally
+            If Reader IsNot Nothing Then Reader.Close()
         End Try
 
 
@@ -262,6 +268,7 @@ Partial Public Class frmSAFT
         ' The same no-op update trick counts the accounts to extend the progress bar.
         If Comando.Falhou Then
             MsgBox("FALHA AO GERAR TABELA DO PLANO DE CONTAS:" + Comando.Mensagem)
+            ConnectionSAFT.Close()
             Return False
         End If
 
@@ -310,10 +317,9 @@ Partial Public Class frmSAFT
                             .AccountDescription = "Descrição da Conta " + .AccountID
                             AddInfo("Erro(*): Conta s/ designação -> " + .AccountID)
                         End If
-                        ' A NULL balance becomes "", which CDec cannot convert. The exception ends
-                        ' the account pass through the general catch.
-                        .OpeningDebitBalance = CDec(CStr("" & Reader.GetValue(Reader.GetOrdinal("DebConta0"))))
-                        .OpeningCreditBalance = CDec(CStr("" & Reader.GetValue(Reader.GetOrdinal("CreConta0"))))
+                        ' A NULL balance is exported as 0.
+                        .OpeningDebitBalance = If(Reader.IsDBNull(Reader.GetOrdinal("DebConta0")), 0, CDec(CStr("" & Reader.GetValue(Reader.GetOrdinal("DebConta0")))))
+                        .OpeningCreditBalance = If(Reader.IsDBNull(Reader.GetOrdinal("CreConta0")), 0, CDec(CStr("" & Reader.GetValue(Reader.GetOrdinal("CreConta0")))))
                     End With
 
                     ' Item grows by one slot per account. When Nothing it becomes a one-element
@@ -416,6 +422,9 @@ Partial Public Class frmSAFT
             SucessoTotal = False
             MsgBox("Erro no Plano de Contas:" + ex.Message)
 
+        Finally
+            If Reader IsNot Nothing Then Reader.Close()
+            ConnectionSAFT.Close()
         End Try
         ' Resets the bar whether or not both passes succeeded.
         Me.BarraV.Value = 0

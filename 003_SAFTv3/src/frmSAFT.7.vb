@@ -403,6 +403,8 @@ Partial Public Class frmSAFT
         Catch ex As Exception
             RetVal = False
             MsgBox("Erro em Linhas Movimentos:" & ex.Message)
+        Finally
+            mConn.Close()
         End Try
 
         Return RetVal
