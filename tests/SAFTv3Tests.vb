@@ -36,6 +36,12 @@ Public Class SAFTv3Tests
         End Using
     End Function
 
+    Private Shared Function Ler(ByVal sFile As String) As AuditFile
+        Using oReader As New StreamReader(sFile)
+            Return DirectCast(New XmlSerializer(GetType(AuditFile)).Deserialize(oReader), AuditFile)
+        End Using
+    End Function
+
     <Fact>
     Public Sub ListsTheInvoicingDocumentTypes()
         Using oForm As frmSAFT = Abrir(BaseComDocumentos(), "FACT")
@@ -52,10 +58,7 @@ Public Class SAFTv3Tests
         Dim sFile As String = Path.Combine(Path.GetTempPath(), "SAFT_Fact.xml")
         Assert.Equal("Ficheiro SAF-T Gerado com sucesso.", String.Join("|", Facturacao(BaseComDocumentos(), sFile)))
 
-        Dim oFile As AuditFile
-        Using oReader As New StreamReader(sFile)
-            oFile = DirectCast(New XmlSerializer(GetType(AuditFile)).Deserialize(oReader), AuditFile)
-        End Using
+        Dim oFile As AuditFile = Ler(sFile)
         With oFile.Header
             Assert.Equal("500000000", .TaxRegistrationNumber)
             Assert.Equal("Lisboa 12345", .CompanyID)
@@ -118,10 +121,7 @@ Public Class SAFTv3Tests
         Using oForm As frmSAFT = Abrir(sLigacao, "FACT", "Curta")
             Assert.Equal("Ficheiro SAF-T Gerado com sucesso.", String.Join("|", Criar(oForm, sFile)))
         End Using
-        Dim oFile As AuditFile
-        Using oReader As New StreamReader(sFile)
-            oFile = DirectCast(New XmlSerializer(GetType(AuditFile)).Deserialize(oReader), AuditFile)
-        End Using
+        Dim oFile As AuditFile = Ler(sFile)
         Assert.Equal("1000", oFile.Header.CompanyAddress.PostalCode)
         Assert.Equal("#Não preenchida#", oFile.MasterFiles.OfType(Of Product).Single(Function(p) p.ProductCode = "R:1").ProductDescription)
         ' Both tax ids stand for a final consumer: the entry keeps its client.
@@ -167,10 +167,7 @@ Public Class SAFTv3Tests
         Dim sFile As String = Path.Combine(Path.GetTempPath(), "SAFT_CTBNulos.xml")
         Using oForm As frmSAFT = Abrir(sLigacao, "CTB")
             Assert.Equal("Ficheiro SAF-T Gerado com sucesso.", String.Join("|", Criar(oForm, sFile)))
-            Dim oContas As GeneralLedger()
-            Using oReader As New StreamReader(sFile)
-                oContas = DirectCast(New XmlSerializer(GetType(AuditFile)).Deserialize(oReader), AuditFile).MasterFiles.OfType(Of GeneralLedger).ToArray()
-            End Using
+            Dim oContas As GeneralLedger() = Ler(sFile).MasterFiles.OfType(Of GeneralLedger).ToArray()
             Assert.Equal(6, oContas.Length)
             Assert.Equal(0D, oContas(0).OpeningDebitBalance)
 
@@ -198,10 +195,7 @@ Public Class SAFTv3Tests
             Assert.Contains("Erro(*): Nif da Entidade -> C900", Controlo(Of TextBox)(oForm, "Info").Text)
         End Using
 
-        Dim oFile As AuditFile
-        Using oReader As New StreamReader(sFile)
-            oFile = DirectCast(New XmlSerializer(GetType(AuditFile)).Deserialize(oReader), AuditFile)
-        End Using
+        Dim oFile As AuditFile = Ler(sFile)
         Assert.Equal(TaxAccountingBasis.C, oFile.Header.TaxAccountingBasis)
         ' Accounts from 1 to 8 only; 2111 is a customer account, 2211 is linked to supplier F001.
         Dim oContas As GeneralLedger() = oFile.MasterFiles.OfType(Of GeneralLedger).ToArray()

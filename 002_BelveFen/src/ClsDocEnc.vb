@@ -310,7 +310,7 @@ Public Class ClsDocEnc
                     m_DocTipoID = CInt(oReader.GetValue(oReader.GetOrdinal("IdTipoDoc")))
                     szDoc = "" & oReader.GetValue(oReader.GetOrdinal("DescEmiDoc"))
                     ' A NULL digit count reads as 0 and takes the 8-digit default below.
-                    nDigitos = CInt(Val("" & oReader.GetValue(oReader.GetOrdinal("NDigNumDoc"))))
+                    nDigitos = If(oReader.IsDBNull(oReader.GetOrdinal("NDigNumDoc")), 0, CInt(oReader.GetValue(oReader.GetOrdinal("NDigNumDoc"))))
                 Else
                     Retorno = False
                     m_Messagem = "Tipo de Documento não existe"
@@ -475,7 +475,7 @@ Public Class ClsDocEnc
                         .UnidadeLinear = "" & oReader.GetValue(oReader.GetOrdinal("DescUniLinProduto"))
                         ' TemULinear is true only when UnidLinProduto is exactly 1; a NULL flag or
                         ' dimension reads as no linear unit.
-                        .TemULinear = (CInt(Val("" & oReader.GetValue(oReader.GetOrdinal("UnidLinProduto")))) = 1)
+                        .TemULinear = (Not oReader.IsDBNull(oReader.GetOrdinal("UnidLinProduto"))) AndAlso (CInt(oReader.GetValue(oReader.GetOrdinal("UnidLinProduto"))) = 1)
                         .ULMedia = CDec(If(oReader.IsDBNull(oReader.GetOrdinal("DimXProduto")), 0, oReader.GetValue(oReader.GetOrdinal("DimXProduto"))))
                     End With
                     '

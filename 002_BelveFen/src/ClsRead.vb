@@ -162,9 +162,9 @@ Public Class ClsRead
             End While
 
             myFStream.Close()
-        Catch ioEx As Exception
+        Catch ex As Exception
             If myFStream IsNot Nothing Then myFStream.Close()
-            m_Mensagem = "ERRO AO LER DADOS EMPRESA.txt >" & ioEx.Message
+            m_Mensagem = "ERRO AO LER DADOS EMPRESA.txt >" & ex.Message
             RetVal = False
         End Try
 
