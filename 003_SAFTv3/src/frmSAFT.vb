@@ -1,393 +1,656 @@
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmSAFT
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Xml
+Imports System.Xml.Serialization
+
+Partial Public Class frmSAFT
     Inherits System.Windows.Forms.Form
 
-    'Form overrides dispose to clean up the component list.
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' Only Tm_Load is created with Me.components, so this disposes the timer; controls in
-        ' Controls are released by the base call instead.
-        If disposing AndAlso components IsNot Nothing Then
-            components.Dispose()
+    ''' <summary>
+    ''' CodSAFT "CTB" selects the accounting file; any other value selects invoicing. Controlo is
+    ''' kept for ClsRead, which reads the company details in Iniciar.
+    ''' </summary>
+    Sub New(ByVal sConnect As String, ByVal CodSAFT As String, ByVal Controlo As String)
+
+        ' This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+        m_Connect = sConnect
+        m_Code = Controlo
+
+        Dim Vers As String = ""
+        With My.Application.Info.Version
+            Vers = .Major & "." & .Minor & "." & .Build & "." & .Revision
+        End With
+        m_CodAPP = CodSAFT
+        If CodSAFT = "CTB" Then
+            Me.Text = "SAF-T (PT 1.01_01) Contabilidade v" & Vers
+            TypeFile = TipoDeFicheiroSAFT.Contabilidade
+        Else
+            Me.Text = "SAF-T (PT 1.01_01) Facturação v" & Vers
+            TypeFile = TipoDeFicheiroSAFT.Facturacao
         End If
-        ' Runs even when components is Nothing, so the window handle and child controls are always
-        ' released.
-        MyBase.Dispose(disposing)
-    End Sub
-
-    'Required by the Windows Form Designer
-    Private components As System.ComponentModel.IContainer
-
-    'NOTE: The following procedure is required by the Windows Form Designer
-    'It can be modified using the Windows Form Designer.  
-    'Do not modify it using the code editor.
-    <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponent()
-        Me.components = New System.ComponentModel.Container
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmSAFT))
-        Me.NomeFile = New System.Windows.Forms.TextBox
-        Me.BarraP = New System.Windows.Forms.ProgressBar
-        Me.oSaveFile = New System.Windows.Forms.SaveFileDialog
-        Me.btn_Saft = New System.Windows.Forms.Button
-        Me.Label1 = New System.Windows.Forms.Label
-        Me.DataInicial = New System.Windows.Forms.DateTimePicker
-        Me.Label2 = New System.Windows.Forms.Label
-        Me.Label3 = New System.Windows.Forms.Label
-        Me.DataFinal = New System.Windows.Forms.DateTimePicker
-        Me.btn_Close = New System.Windows.Forms.Button
-        Me.btn_File = New System.Windows.Forms.Button
-        Me.Label4 = New System.Windows.Forms.Label
-        Me.Panel1 = New System.Windows.Forms.Panel
-        Me.Labelerr = New System.Windows.Forms.Label
-        Me.Info = New System.Windows.Forms.TextBox
-        Me.BarraV = New System.Windows.Forms.ProgressBar
-        Me.ListaDocs = New System.Windows.Forms.ListView
-        Me.Codigo = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
-        Me.Designação = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
-        Me.SAFT = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
-        Me.lblEmpresa = New System.Windows.Forms.Label
-        Me.Tm_Load = New System.Windows.Forms.Timer(Me.components)
-        Me.btn_validar = New System.Windows.Forms.Button
-        Me.btn_analizar = New System.Windows.Forms.Button
-        Me.Ajuda = New System.Windows.Forms.HelpProvider
-        Me.Label5 = New System.Windows.Forms.Label
-        Me.Panel1.SuspendLayout()
-        Me.SuspendLayout()
-        '
-        'NomeFile
-        '
-        Me.NomeFile.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
-                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.NomeFile.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.CustomSource
-        Me.NomeFile.Enabled = False
-        Me.NomeFile.Location = New System.Drawing.Point(97, 363)
-        Me.NomeFile.Name = "NomeFile"
-        Me.NomeFile.Size = New System.Drawing.Size(491, 20)
-        Me.NomeFile.TabIndex = 1
-        '
-        'BarraP
-        '
-        Me.BarraP.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
-                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.BarraP.Location = New System.Drawing.Point(6, 289)
-        Me.BarraP.Name = "BarraP"
-        Me.BarraP.Size = New System.Drawing.Size(621, 12)
-        Me.BarraP.TabIndex = 5
-        '
-        'btn_Saft
-        '
-        Me.btn_Saft.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
-                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btn_Saft.Enabled = False
-        Me.btn_Saft.Image = CType(resources.GetObject("btn_Saft.Image"), System.Drawing.Image)
-        Me.btn_Saft.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btn_Saft.Location = New System.Drawing.Point(8, 389)
-        Me.btn_Saft.Name = "btn_Saft"
-        Me.btn_Saft.Size = New System.Drawing.Size(227, 50)
-        Me.btn_Saft.TabIndex = 7
-        Me.btn_Saft.Text = "Criar Ficheiro SAFT-PT_1_01"
-        Me.btn_Saft.UseVisualStyleBackColor = True
-        '
-        'Label1
-        '
-        Me.Label1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(5, 366)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(90, 13)
-        Me.Label1.TabIndex = 8
-        Me.Label1.Text = "Nome do Ficheiro"
-        '
-        'DataInicial
-        '
-        Me.DataInicial.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.DataInicial.CustomFormat = "yyyy-MM-dd"
-        Me.DataInicial.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.DataInicial.Location = New System.Drawing.Point(97, 341)
-        Me.DataInicial.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
-        Me.DataInicial.Name = "DataInicial"
-        Me.DataInicial.Size = New System.Drawing.Size(84, 20)
-        Me.DataInicial.TabIndex = 9
-        '
-        'Label2
-        '
-        Me.Label2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.Label2.AutoSize = True
-        Me.Label2.Location = New System.Drawing.Point(5, 345)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(80, 13)
-        Me.Label2.TabIndex = 10
-        Me.Label2.Text = "Exportar do Dia"
-        '
-        'Label3
-        '
-        Me.Label3.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.Label3.AutoSize = True
-        Me.Label3.Location = New System.Drawing.Point(187, 345)
-        Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(22, 13)
-        Me.Label3.TabIndex = 11
-        Me.Label3.Text = "até"
-        '
-        'DataFinal
-        '
-        Me.DataFinal.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.DataFinal.CustomFormat = "yyyy-MM-dd"
-        Me.DataFinal.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.DataFinal.Location = New System.Drawing.Point(215, 341)
-        Me.DataFinal.MinDate = New Date(2007, 1, 1, 0, 0, 0, 0)
-        Me.DataFinal.Name = "DataFinal"
-        Me.DataFinal.Size = New System.Drawing.Size(84, 20)
-        Me.DataFinal.TabIndex = 12
-        '
-        'btn_Close
-        '
-        Me.btn_Close.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btn_Close.Image = CType(resources.GetObject("btn_Close.Image"), System.Drawing.Image)
-        Me.btn_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btn_Close.Location = New System.Drawing.Point(531, 389)
-        Me.btn_Close.Name = "btn_Close"
-        Me.btn_Close.Size = New System.Drawing.Size(109, 50)
-        Me.btn_Close.TabIndex = 13
-        Me.btn_Close.Text = "Fechar"
-        Me.btn_Close.UseVisualStyleBackColor = True
-        '
-        'btn_File
-        '
-        Me.btn_File.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btn_File.Image = CType(resources.GetObject("btn_File.Image"), System.Drawing.Image)
-        Me.btn_File.Location = New System.Drawing.Point(592, 348)
-        Me.btn_File.Name = "btn_File"
-        Me.btn_File.Size = New System.Drawing.Size(48, 35)
-        Me.btn_File.TabIndex = 6
-        Me.btn_File.UseVisualStyleBackColor = True
-        '
-        'Label4
-        '
-        Me.Label4.AutoSize = True
-        Me.Label4.Location = New System.Drawing.Point(5, 9)
-        Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(99, 13)
-        Me.Label4.TabIndex = 14
-        Me.Label4.Text = "Dados da empresa "
-        '
-        'Panel1
-        '
-        Me.Panel1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
-                    Or System.Windows.Forms.AnchorStyles.Left) _
-                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Panel1.Controls.Add(Me.Labelerr)
-        Me.Panel1.Controls.Add(Me.Info)
-        Me.Panel1.Controls.Add(Me.BarraV)
-        Me.Panel1.Controls.Add(Me.ListaDocs)
-        Me.Panel1.Controls.Add(Me.lblEmpresa)
-        Me.Panel1.Controls.Add(Me.BarraP)
-        Me.Panel1.Location = New System.Drawing.Point(8, 25)
-        Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(634, 317)
-        Me.Panel1.TabIndex = 15
-        '
-        'Labelerr
-        '
-        Me.Labelerr.BackColor = System.Drawing.Color.RoyalBlue
-        Me.Labelerr.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Labelerr.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Labelerr.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Labelerr.ForeColor = System.Drawing.SystemColors.Window
-        Me.Labelerr.Location = New System.Drawing.Point(6, 166)
-        Me.Labelerr.Name = "Labelerr"
-        Me.Labelerr.Size = New System.Drawing.Size(621, 17)
-        Me.Labelerr.TabIndex = 17
-        Me.Labelerr.Text = "Evolução do Processo"
-        '
-        'Info
-        '
-        Me.Info.BackColor = System.Drawing.SystemColors.Info
-        Me.Ajuda.SetHelpKeyword(Me.Info, "10004")
-        Me.Ajuda.SetHelpNavigator(Me.Info, System.Windows.Forms.HelpNavigator.TopicId)
-        Me.Ajuda.SetHelpString(Me.Info, "")
-        Me.Info.Location = New System.Drawing.Point(6, 186)
-        Me.Info.Multiline = True
-        Me.Info.Name = "Info"
-        Me.Info.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.Ajuda.SetShowHelp(Me.Info, True)
-        Me.Info.Size = New System.Drawing.Size(621, 97)
-        Me.Info.TabIndex = 3
-        '
-        'BarraV
-        '
-        Me.BarraV.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
-                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.BarraV.Location = New System.Drawing.Point(6, 300)
-        Me.BarraV.Name = "BarraV"
-        Me.BarraV.Size = New System.Drawing.Size(621, 10)
-        Me.BarraV.TabIndex = 16
-        '
-        'ListaDocs
-        '
-        Me.ListaDocs.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
-                    Or System.Windows.Forms.AnchorStyles.Left) _
-                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.ListaDocs.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.Codigo, Me.Designação, Me.SAFT})
-        Me.ListaDocs.FullRowSelect = True
-        Me.ListaDocs.GridLines = True
-        Me.Ajuda.SetHelpKeyword(Me.ListaDocs, "10005")
-        Me.ListaDocs.Location = New System.Drawing.Point(291, 3)
-        Me.ListaDocs.Name = "ListaDocs"
-        Me.Ajuda.SetShowHelp(Me.ListaDocs, True)
-        Me.ListaDocs.Size = New System.Drawing.Size(336, 160)
-        Me.ListaDocs.TabIndex = 1
-        Me.ListaDocs.UseCompatibleStateImageBehavior = False
-        Me.ListaDocs.View = System.Windows.Forms.View.Details
-        '
-        'Codigo
-        '
-        Me.Codigo.Text = "Código"
-        Me.Codigo.Width = 50
-        '
-        'Designação
-        '
-        Me.Designação.Text = "Designação"
-        Me.Designação.Width = 160
-        '
-        'SAFT
-        '
-        Me.SAFT.Text = "SAFT"
-        Me.SAFT.Width = 80
-        '
-        'lblEmpresa
-        '
-        Me.lblEmpresa.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
-                    Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.lblEmpresa.BackColor = System.Drawing.Color.RoyalBlue
-        Me.lblEmpresa.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.lblEmpresa.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblEmpresa.ForeColor = System.Drawing.Color.White
-        Me.lblEmpresa.Location = New System.Drawing.Point(6, 3)
-        Me.lblEmpresa.Name = "lblEmpresa"
-        Me.lblEmpresa.Size = New System.Drawing.Size(280, 160)
-        Me.lblEmpresa.TabIndex = 0
-        Me.lblEmpresa.Text = "Carregar dados, aguarde um momento p.f."
-        '
-        'Tm_Load
-        '
-        Me.Tm_Load.Interval = 50
-        '
-        'btn_validar
-        '
-        Me.btn_validar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btn_validar.Image = CType(resources.GetObject("btn_validar.Image"), System.Drawing.Image)
-        Me.btn_validar.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btn_validar.Location = New System.Drawing.Point(241, 389)
-        Me.btn_validar.Name = "btn_validar"
-        Me.btn_validar.Size = New System.Drawing.Size(139, 50)
-        Me.btn_validar.TabIndex = 17
-        Me.btn_validar.Text = "Verificar"
-        Me.btn_validar.UseVisualStyleBackColor = True
-        '
-        'btn_analizar
-        '
-        Me.btn_analizar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btn_analizar.Image = CType(resources.GetObject("btn_analizar.Image"), System.Drawing.Image)
-        Me.btn_analizar.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btn_analizar.Location = New System.Drawing.Point(386, 389)
-        Me.btn_analizar.Name = "btn_analizar"
-        Me.btn_analizar.Size = New System.Drawing.Size(139, 50)
-        Me.btn_analizar.TabIndex = 18
-        Me.btn_analizar.Text = "Analizar"
-        Me.btn_analizar.UseVisualStyleBackColor = True
-        '
-        'Ajuda
-        '
-        Me.Ajuda.HelpNamespace = "C:\Projectos\2007\Helps\helpCopiaZip\HtmlHelp\helpCopiaZip.chm"
-        '
-        'Label5
-        '
-        Me.Label5.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label5.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label5.Location = New System.Drawing.Point(562, 7)
-        Me.Label5.Name = "Label5"
-        Me.Label5.Size = New System.Drawing.Size(74, 14)
-        Me.Label5.TabIndex = 19
-        Me.Label5.Text = "2011.03.23"
-        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        '
-        'frmSAFT
-        '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(649, 444)
-        Me.Controls.Add(Me.Label5)
-        Me.Controls.Add(Me.btn_analizar)
-        Me.Controls.Add(Me.btn_validar)
-        Me.Controls.Add(Me.Panel1)
-        Me.Controls.Add(Me.Label4)
-        Me.Controls.Add(Me.btn_Close)
-        Me.Controls.Add(Me.DataFinal)
-        Me.Controls.Add(Me.Label3)
-        Me.Controls.Add(Me.Label2)
-        Me.Controls.Add(Me.DataInicial)
-        Me.Controls.Add(Me.Label1)
-        Me.Controls.Add(Me.btn_Saft)
-        Me.Controls.Add(Me.btn_File)
-        Me.Controls.Add(Me.NomeFile)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
-        Me.KeyPreview = True
-        Me.MaximizeBox = False
-        Me.MinimizeBox = False
-        Me.Name = "frmSAFT"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Form1"
-        Me.Panel1.ResumeLayout(False)
-        Me.Panel1.PerformLayout()
-        Me.ResumeLayout(False)
-        Me.PerformLayout()
+        m_ver = Nothing
 
     End Sub
-    ''' <summary>
-    ''' WithEvents fields are bound to Handles clauses by name; renaming one means renaming it in
-    ''' InitializeComponent as well.
-    ''' </summary>
-    Friend WithEvents NomeFile As System.Windows.Forms.TextBox
-    Friend WithEvents BarraP As System.Windows.Forms.ProgressBar
-    Friend WithEvents oSaveFile As System.Windows.Forms.SaveFileDialog
-    Friend WithEvents btn_Saft As System.Windows.Forms.Button
-    Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents DataInicial As System.Windows.Forms.DateTimePicker
-    Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents DataFinal As System.Windows.Forms.DateTimePicker
-    Friend WithEvents btn_Close As System.Windows.Forms.Button
-    Friend WithEvents btn_File As System.Windows.Forms.Button
-    Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents lblEmpresa As System.Windows.Forms.Label
-    ''' <summary>
-    ''' Timers start disabled, and InitializeComponent never enables Tm_Load, so it only ticks every
-    ''' 50 ms once started.
-    ''' </summary>
-    Friend WithEvents Tm_Load As System.Windows.Forms.Timer
-    Friend WithEvents BarraV As System.Windows.Forms.ProgressBar
-    Friend WithEvents ListaDocs As System.Windows.Forms.ListView
-    Friend WithEvents Codigo As System.Windows.Forms.ColumnHeader
-    Friend WithEvents Designação As System.Windows.Forms.ColumnHeader
-    Friend WithEvents SAFT As System.Windows.Forms.ColumnHeader
-    Friend WithEvents btn_validar As System.Windows.Forms.Button
-    Friend WithEvents btn_analizar As System.Windows.Forms.Button
-    Friend WithEvents Info As System.Windows.Forms.TextBox
-    Friend WithEvents Labelerr As System.Windows.Forms.Label
-    Friend WithEvents Ajuda As System.Windows.Forms.HelpProvider
-    Friend WithEvents Label5 As System.Windows.Forms.Label
 
-    Dim m_Connect As String
-    Dim m_Code As String
-    Dim TypeFile As TipoDeFicheiroSAFT
-    Dim dados As ClsRead
-    Private m_Conn As SqlClient.SqlConnection
-    Private m_ver As frVer
-    Private m_CodAPP As String
-    Private TotalErros As Int32
+    ''' <summary>
+    ''' Loading is left to Tm_Load so it runs after the form has been created. All action buttons
+    ''' stay disabled until Iniciar finishes.
+    ''' </summary>
+    Private Sub frmSAFT_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        btn_Close.Enabled = False
+        btn_File.Enabled = False
+        btn_Saft.Enabled = False
+        Tm_Load.Enabled = True
+    End Sub
 
+    Private Sub Iniciar()
+        ' The timer is stopped first so that Iniciar runs only once, however long the connection
+        ' and queries take.
+        Tm_Load.Enabled = False
+        Dim Value As Boolean = True
+        dados = New ClsRead(My.Application.Info.DirectoryPath, m_Code)
+        ' These are the defaults, from 1 January of the current year to now. For accounting, the
+        ' start date is replaced below by 1 January of dados.AnoCTB.
+        DataInicial.Value = DateSerial(Year(Now), 1, 1)
+        DataFinal.Value = Now
+
+        With dados
+            If .ReadFile Then
+                lblEmpresa.Text = .Empresa
+                lblEmpresa.Text &= vbCrLf & .Morada
+                lblEmpresa.Text &= vbCrLf & .Cidade
+                lblEmpresa.Text &= vbCrLf & .CPostal
+                lblEmpresa.Text &= vbCrLf & .Pais
+                lblEmpresa.Text &= vbCrLf & "NIPC:" & .NIF
+                Try
+                    m_Conn = New SqlClient.SqlConnection(m_Connect)
+                    m_Conn.Open()
+
+                    ' Clear removes the columns as well as the items, so the three columns are
+                    ' rebuilt here. Their order (code, designation, SAFT) must match the order in
+                    ' which the loaders add sub-items.
+                    With Me.ListaDocs
+                        .Clear()
+                        Dim cabec As New ColumnHeader
+                        cabec.Text = "Código"
+                        cabec.Width = 50
+                        cabec.TextAlign = HorizontalAlignment.Left
+                        .Columns.Add(cabec)
+
+                        cabec = New ColumnHeader
+                        cabec.Text = "Designação"
+                        cabec.Width = 170
+                        cabec.TextAlign = HorizontalAlignment.Left
+                        .Columns.Add(cabec)
+
+                        cabec = New ColumnHeader
+                        cabec.Text = "SAFT"
+                        cabec.Width = 80
+                        cabec.TextAlign = HorizontalAlignment.Left
+                        .Columns.Add(cabec)
+
+                        If TypeFile = TipoDeFicheiroSAFT.Contabilidade Then
+                            lblEmpresa.Text &= vbCrLf & "ANO:" & dados.AnoCTB
+                            DataInicial.Value = DateSerial(dados.AnoCTB, 1, 1)
+                            LoadDocumentosCTB()
+                        Else
+                            LoadDocumentosFact()
+                        End If
+
+                    End With
+                Catch myerror As SqlException
+                    lblEmpresa.Text = "Abrir Ligação:" & myerror.Message
+                    Value = False
+                Catch Error_Desc As Exception
+                    lblEmpresa.Text = "Ligar:" & Error_Desc.Message
+                    Value = False
+                End Try
+            Else
+                lblEmpresa.Text = .Mensagem
+                Value = False
+            End If
+        End With
+        btn_File.Enabled = True
+        btn_Close.Enabled = True
+        ' On failure btn_File stays disabled. btn_Saft is only enabled after a file is chosen, so
+        ' generation cannot start.
+        If Value = False Then
+            btn_File.Enabled = False
+        Else
+
+            ' The start date can only be edited for invoicing. For accounting it stays fixed at 1
+            ' January of AnoCTB, which also fixes FiscalYear.
+            DataInicial.Enabled = TypeFile = TipoDeFicheiroSAFT.Facturacao
+            DataFinal.Enabled = True
+            btn_File.Enabled = True
+
+        End If
+        ' Analysis and validation stay off until a target file is chosen.
+        btn_analizar.Enabled = False
+        btn_validar.Enabled = False
+    End Sub
+
+    Private Sub LoadDocumentosFact()
+        Dim mycmd As SqlCommand
+        Dim mRead As SqlDataReader = Nothing
+        Dim mDados As SqlClient.SqlConnectionStringBuilder
+        Dim TimeOut As Integer
+        Dim SQLCmd As String
+        Dim Codigo As String = ""
+        Dim Descricao As String = ""
+        Dim SaftDoc As String = ""
+
+
+        mDados = New SqlClient.SqlConnectionStringBuilder(m_Connect)
+        ' The command timeout reuses the connection string's Connect Timeout. For example,
+        ' "Connect Timeout=30" gives queries 30 seconds.
+        TimeOut = "" & mDados.Item("Connect Timeout")
+        mycmd = m_Conn.CreateCommand()
+
+        ' Only types with DestTipoDoc = 1, TipoCCDoc > 0 and SAFTTipoDoc between 1 and 8 are
+        ' listed. Because of that filter, the ELSE branch never applies to the rows returned.
+        SQLCmd = "SELECT CodTipoDoc as Codigo, DesTipoDoc as Designacao, " & _
+         " CASE T.SAFTTipoDoc " & _
+          " WHEN 1 THEN 'Factura' " & _
+          " WHEN 2 THEN 'Nota de Débito' " & _
+          " WHEN 3 THEN 'Ali.Imobilizado' " & _
+          " WHEN 4 THEN 'Nota de Crédito' " & _
+          " WHEN 5 THEN 'Talão de Devolução' " & _
+          " WHEN 6 THEN 'Devolução Imobilizado' " & _
+          " WHEN 7 THEN 'Venda a Dinheiro' " & _
+          " WHEN 8 THEN 'Talão de Venda'" & _
+                " ELSE '' END AS SAFT " & _
+         " FROM TipoDocumento AS T " & _
+         " WHERE DestTipoDoc = 1 AND (" & _
+           " TipoCCDoc > 0 " & _
+         " AND SAFTTipoDoc IN ( 1,2,3,4,5,6,7,8) ) "
+
+        Try
+            With mycmd
+                .CommandText = SQLCmd
+                .CommandTimeout = TimeOut
+                .CommandType = CommandType.Text
+                mRead = .ExecuteReader()
+
+            End With
+
+
+            Dim cabec As Windows.Forms.ListViewItem = Nothing
+            Dim item As Windows.Forms.ListViewItem.ListViewSubItem = Nothing
+
+            While mRead.Read
+                ' Concatenating with "" turns a DBNull column into an empty string.
+                Codigo = "" & mRead.GetValue(mRead.GetOrdinal("Codigo"))
+                Descricao = "" & mRead.GetValue(mRead.GetOrdinal("Designacao"))
+                SaftDoc = "" & mRead.GetValue(mRead.GetOrdinal("SAFT"))
+                cabec = New Windows.Forms.ListViewItem
+                cabec.Text = Codigo
+                item = New Windows.Forms.ListViewItem.ListViewSubItem
+                item.Text = Descricao
+                cabec.SubItems.Add(item)
+                item = New Windows.Forms.ListViewItem.ListViewSubItem
+                item.Text = SaftDoc
+                cabec.SubItems.Add(item)
+                Me.ListaDocs.Items.Add(cabec)
+            End While
+
+            mRead.Close()
+
+        Catch ex As Exception
+            If mRead IsNot Nothing Then mRead.Close()
+            lblEmpresa.Text = lblEmpresa.Text & vbCrLf & "ERRO: " & ex.Message
+        End Try
+
+
+    End Sub
+    Private Sub LoadDocumentosCTB()
+        Dim mycmd As SqlCommand
+        Dim mRead As SqlDataReader = Nothing
+        Dim mDados As SqlClient.SqlConnectionStringBuilder
+        Dim TimeOut As Integer
+        Dim SQLCmd As String
+        Dim Codigo As String = ""
+        Dim Descricao As String = ""
+        Dim SaftDoc As String = ""
+
+
+        mDados = New SqlClient.SqlConnectionStringBuilder(m_Connect)
+        TimeOut = "" & mDados.Item("Connect Timeout")
+        mycmd = m_Conn.CreateCommand()
+
+        ' Unlike the invoicing query, this one has no filter. Every document type is listed, and
+        ' those whose SaftTipoDoc is neither 1 nor 2 show an empty SAFT column.
+        SQLCmd = "SELECT CodTipoDoc as Codigo, DescTipoDoc as Designacao, " & _
+         " CASE SaftTipoDoc " & _
+          " WHEN 1 THEN 'Anexo I/O' " & _
+          " WHEN 2 THEN 'Anexo P' " & _
+          " ELSE '' END AS SAFT " & _
+         " FROM TipoDocumento AS T "
+
+        Try
+            With mycmd
+                .CommandText = SQLCmd
+                .CommandTimeout = TimeOut
+                .CommandType = CommandType.Text
+                mRead = .ExecuteReader()
+
+            End With
+
+
+            Dim cabec As Windows.Forms.ListViewItem = Nothing
+            Dim item As Windows.Forms.ListViewItem.ListViewSubItem = Nothing
+
+            While mRead.Read
+                Codigo = "" & mRead.GetValue(mRead.GetOrdinal("Codigo"))
+                Descricao = "" & mRead.GetValue(mRead.GetOrdinal("Designacao"))
+                SaftDoc = "" & mRead.GetValue(mRead.GetOrdinal("SAFT"))
+                cabec = New Windows.Forms.ListViewItem
+                cabec.Text = Codigo
+                item = New Windows.Forms.ListViewItem.ListViewSubItem
+                item.Text = Descricao
+                cabec.SubItems.Add(item)
+                item = New Windows.Forms.ListViewItem.ListViewSubItem
+                item.Text = SaftDoc
+                cabec.SubItems.Add(item)
+                Me.ListaDocs.Items.Add(cabec)
+            End While
+
+            mRead.Close()
+
+        Catch ex As Exception
+            If mRead IsNot Nothing Then mRead.Close()
+            lblEmpresa.Text = lblEmpresa.Text & vbCrLf & "ERRO: " & ex.Message
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Returns False and shows a message on any failure. An error while creating the serializer or
+    ''' opening the file is reported by the outer handler.
+    ''' </summary>
+    Private Function WriteXML(ByVal FullNameXml As String, ByVal Auditoria As AuditFile) As Boolean
+        Dim mXmlStw As IO.StreamWriter
+        Dim Value As Boolean = True
+        Try
+            Dim mXSer As New XmlSerializer(GetType(AuditFile))
+
+            mXmlStw = New IO.StreamWriter(FullNameXml)
+            Try
+                mXSer.Serialize(mXmlStw, Auditoria)
+                mXmlStw.Close()
+            Catch myIoe As IO.IOException
+                MsgBox("Erro IO:" & myIoe.Message)
+                mXmlStw.Close()
+                Value = False
+            Catch myerror As Xml.XmlException
+                MsgBox("Erro XML:" & myerror.Message)
+                mXmlStw.Close()
+                Value = False
+            Catch myEsq As System.Xml.Schema.XmlSchemaValidationException
+                MsgBox("Erro Esquema:" & myEsq.Message)
+                mXmlStw.Close()
+                Value = False
+            Catch ex As Exception
+                MsgBox("Erro Geral:" & ex.Message)
+                mXmlStw.Close()
+                Value = False
+            End Try
+        Catch error_desc As Exception
+            MsgBox("Erro de Serialização:" & error_desc.Message)
+            Value = False
+        End Try
+        Return Value
+    End Function
+
+    ''' <summary>
+    ''' The suggested name is built from the NIF; for example, NIF 123456789 gives
+    ''' "SAF-T_123456789.xml". Cancelling clears the path and disables generation.
+    ''' </summary>
+    Private Sub btn_File_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_File.Click
+        With Me.oSaveFile
+            .FileName = "SAF-T_" & dados.NIF & ".xml"
+            .Filter = "Ficheiros XML(*.xml)|*.xml"
+            If .ShowDialog = Windows.Forms.DialogResult.OK Then
+                Me.NomeFile.Text = .FileName
+                btn_Saft.Enabled = True
+                btn_analizar.Enabled = True
+                btn_validar.Enabled = True
+            Else
+                Me.NomeFile.Text = ""
+                btn_Saft.Enabled = False
+                btn_analizar.Enabled = False
+                btn_validar.Enabled = False
+            End If
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Analysis and validation are re-enabled only after a successful generation.
+    ''' </summary>
+    Private Sub btn_Saft_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Saft.Click
+        If GerarFicheiroXML() Then
+            btn_analizar.Enabled = True
+            btn_validar.Enabled = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' End terminates the whole application, not only this form.
+    ''' </summary>
+    Private Sub btn_Close_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Close.Click
+        Me.Close()
+        End
+    End Sub
+
+    ''' <summary>
+    ''' Builds the audit file in memory and writes it only when every step succeeds and TotalErros
+    ''' stays 0. A failed step jumps to Fim without writing anything.
+    ''' </summary>
+    Private Function GerarFicheiroXML() As Boolean
+        Dim Auditoria As New AuditFile
+        Dim TabelaIva As New TaxTable
+
+        IniciarInfo()
+        With Me.BarraP
+            ' Both bars are reset from any previous run before their limits change. Each completed
+            ' step then adds one to BarraP.
+            .Value = .Minimum
+            .Minimum = 0
+            .Value = 0
+            ' The invoicing path adds six steps, matching its maximum of 5 + 1.
+            .Maximum = IIf(TypeFile = TipoDeFicheiroSAFT.Facturacao, 5, 6) + 1
+            .Visible = True
+        End With
+        TotalErros = 0
+        BarraP.Value += 1
+
+        With Me.BarraV
+            .Value = .Minimum
+            .Minimum = 0
+            .Value = 0
+            ' Three steps, matching the three increments in the header block.
+            .Maximum = 3
+            .Visible = True
+        End With
+        With Auditoria
+            .Header = New Header
+            With .Header
+                BarraV.Value += 1
+                .AuditFileVersion = "1.01_01"
+                ' Missing registry data only warns. Generation continues and TotalErros is not
+                ' increased.
+                If dados.CSCity.Trim.Length = 0 Or dados.CSNumero.Trim.Length = 0 Then
+                    MsgBox("Verifique o preenchimento da Conservatória e/ou Nº de Registo", vbCritical, "Controlo de validade")
+                    AddInfo("Erro na Conservatória e/ou Nº de Registo")
+                End If
+                .CompanyID = dados.CSCity & " " & dados.CSNumero
+                ' Spaces and dots are removed; for example, "123.456.789" becomes "123456789".
+                .TaxRegistrationNumber = Replace(Replace(dados.NIF, " ", ""), ".", "")
+                If TypeFile = TipoDeFicheiroSAFT.Facturacao Then
+                    .TaxAccountingBasis = TaxAccountingBasis.F
+                Else
+                    .TaxAccountingBasis = TaxAccountingBasis.C
+                End If
+                BarraV.Value += 1
+                .CompanyName = dados.Empresa
+                .CompanyAddress = New AddressStructurePT
+                With .CompanyAddress
+                    .Country = dados.Pais
+                    .City = dados.Cidade
+                    .AddressDetail = dados.Morada
+                    ' Keeps the first 8 characters, so "1000-001 Lisboa" becomes "1000-001"; a
+                    ' shorter CPostal is kept whole.
+                    .PostalCode = Strings.Left(dados.CPostal, 8)
+                    ' The file always carries PT as the country, whatever dados.Pais holds.
+                    .Country = "PT"
+                End With
+                BarraV.Value += 1
+                ' The fiscal year follows the start date, so a range crossing a year boundary is
+                ' labelled with the starting year.
+                .FiscalYear = Year(DataInicial.Value)
+                .StartDate = DataInicial.Value
+                .EndDate = DataFinal.Value
+                .CurrencyCode = "EUR"
+                .DateCreated = Now
+                If TypeFile = TipoDeFicheiroSAFT.Facturacao Then
+                    .TaxEntity = "Global"
+                Else
+                    .TaxEntity = "Sede"
+                End If
+                .ProductCompanyTaxID = "999999990"
+                .SoftwareCertificateNumber = "47"
+                If TypeFile = TipoDeFicheiroSAFT.Facturacao Then
+                    .ProductID = "GESTÃOCYRAREN/Cyraren"
+                    .ProductVersion = "2011"
+                Else
+                    .ProductID = "Contabilidade/Cyraren"
+                    .ProductVersion = "2011"
+                End If
+                .Telephone = "200000000"
+                .Email = "geral@empresa.example"
+                .Website = "www.empresa.example"
+            End With
+            If TypeFile = TipoDeFicheiroSAFT.Facturacao Then
+                BarraP.Value += 1
+                Me.BarraV.Value = 0
+                Me.BarraV.Maximum = 5
+                Me.BarraV.Visible = True
+                ' Four IVA rates are written: reduced 5, intermediate 12, normal 20 and exempt 0.
+                ' ReDim Preserve grows the array one slot at a time and keeps the entries already
+                ' set.
+                With TabelaIva
+                    ReDim Preserve .TaxTableEntry(0)
+                    .TaxTableEntry(0) = New TaxTableEntry
+                    With .TaxTableEntry(0)
+                        .TaxType = TaxType.IVA
+                        .TaxCountryRegion = "PT"
+                        .TaxCode = "RED"
+                        .Description = "Taxa reduzida"
+                        .TaxExpirationDateSpecified = False
+                        ' ItemElementName tells the serializer to write Item as a TaxPercentage
+                        ' element. It must be set together with Item.
+                        .ItemElementName = ItemChoiceType.TaxPercentage
+                        .Item = 5
+
+                    End With
+
+                    ReDim Preserve .TaxTableEntry(1)
+                    .TaxTableEntry(1) = New TaxTableEntry
+                    With .TaxTableEntry(1)
+                        .TaxType = TaxType.IVA
+                        .TaxCountryRegion = "PT"
+                        .TaxCode = "INT"
+                        .Description = "Taxa Intermédia"
+                        .TaxExpirationDateSpecified = False
+                        .ItemElementName = ItemChoiceType.TaxPercentage
+                        .Item = 12
+
+                    End With
+
+                    ReDim Preserve .TaxTableEntry(2)
+                    .TaxTableEntry(2) = New TaxTableEntry
+                    With .TaxTableEntry(2)
+                        .TaxType = TaxType.IVA
+                        .TaxCountryRegion = "PT"
+                        .TaxCode = "NOR"
+                        .Description = "Taxa Normal"
+                        .TaxExpirationDateSpecified = False
+                        .ItemElementName = ItemChoiceType.TaxPercentage
+                        .Item = 20
+
+                    End With
+
+                    ReDim Preserve .TaxTableEntry(3)
+                    .TaxTableEntry(3) = New TaxTableEntry
+                    With .TaxTableEntry(3)
+                        .TaxType = TaxType.IVA
+                        .TaxCountryRegion = "PT"
+                        .TaxCode = "ISE"
+                        .Description = "Taxa Isenta"
+                        .TaxExpirationDateSpecified = False
+                        .ItemElementName = ItemChoiceType.TaxPercentage
+                        .Item = 0
+
+                    End With
+                End With
+
+                ' The tax table takes slot 0 of MasterFiles before products and customers are
+                ' filled into the same array.
+                ReDim .MasterFiles(0)
+                .MasterFiles(0) = TabelaIva
+                BarraP.Value += 1
+                If Not PreencherProdutos(.MasterFiles) Then GoTo Fim
+                BarraP.Value += 1
+                If Not PreencherClientes(.MasterFiles) Then GoTo Fim
+                BarraP.Value += 1
+                ' Only the invoicing path creates SourceDocuments. The accounting path fills
+                ' GeneralLedgerEntries instead.
+                .SourceDocuments = New SourceDocuments
+                .SourceDocuments.SalesInvoices = New SourceDocumentsSalesInvoices
+                If Not PreencherDocumentos(.MasterFiles, .SourceDocuments.SalesInvoices) Then GoTo Fim
+
+            Else
+                BarraP.Value += 1
+                If Not PreencherPlanoContas(.MasterFiles) Then GoTo Fim
+                BarraP.Value += 1
+                If Not PreencherMovimentos(.MasterFiles, .GeneralLedgerEntries) Then GoTo Fim
+                BarraP.Value += 1
+                If Not PreencherCTB_Cli_For(.MasterFiles) Then GoTo Fim
+            End If
+        End With
+        BarraV.Value = BarraV.Maximum
+        BarraP.Value += 1
+        ' TotalErros is reset at the start and is only raised by the fill routines. Any error
+        ' blocks writing and falls through to Fim.
+        If TotalErros > 0 Then
+            MsgBox("Verificar os erros internos da contabilidade.", MsgBoxStyle.Critical)
+        Else
+            If WriteXML(NomeFile.Text, Auditoria) Then
+                MsgBox("Ficheiro SAF-T Gerado com sucesso.", MsgBoxStyle.OkOnly)
+                Return True
+            End If
+            Return False
+        End If
+' Reached by a failed step or by internal errors. The bars are hidden and no file is written.
+Fim:
+        BarraV.Visible = False
+        BarraP.Visible = False
+        Return False
+    End Function
+
+
+
+    ''' <summary>
+    ''' Verificar: validates the chosen file against the schema of the classes WriteXML serializes and
+    ''' lists each error with its line and position.
+    ''' </summary>
+    Private Sub btn_validar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_validar.Click
+        Dim Erros As Integer = 0
+        IniciarInfo()
+        AddInfo("Verificar " & NomeFile.Text)
+        Try
+            Dim Esquemas As New Serialization.XmlSchemas
+            Dim Exportador As New Serialization.XmlSchemaExporter(Esquemas)
+            Exportador.ExportTypeMapping(New Serialization.XmlReflectionImporter().ImportTypeMapping(GetType(AuditFile)))
+            Dim Definicoes As New XmlReaderSettings
+            Definicoes.ValidationType = ValidationType.Schema
+            For Each Esquema As Schema.XmlSchema In Esquemas
+                Definicoes.Schemas.Add(Esquema)
+            Next
+            AddHandler Definicoes.ValidationEventHandler, Sub(o As Object, ev As Schema.ValidationEventArgs)
+                                                              Erros += 1
+                                                              AddInfo("Linha " & ev.Exception.LineNumber & ", posição " & ev.Exception.LinePosition & ": " & ev.Message)
+                                                          End Sub
+            Using Leitor As XmlReader = XmlReader.Create(NomeFile.Text, Definicoes)
+                While Leitor.Read()
+                End While
+            End Using
+            If Erros = 0 Then
+                AddInfo("Ficheiro válido.")
+                MsgBox("Ficheiro SAF-T válido.", MsgBoxStyle.OkOnly)
+            Else
+                MsgBox("O ficheiro SAF-T tem " & Erros & " erro(s).", MsgBoxStyle.Critical)
+            End If
+        Catch myIoe As IO.IOException
+            MsgBox("Erro IO:" & myIoe.Message)
+        Catch myerror As Xml.XmlException
+            MsgBox("Erro XML:" & myerror.Message)
+        Catch myEsq As System.Xml.Schema.XmlSchemaValidationException
+            MsgBox("Erro Esquema:" & myEsq.Message)
+        Catch ex As Exception
+            MsgBox("Erro Geral:" & ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Analizar: reads the chosen file back and lists its master-file entries by kind, and its
+    ''' documents or transactions and their amounts against NumberOfEntries, TotalDebit and
+    ''' TotalCredit.
+    ''' </summary>
+    Private Sub btn_analizar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_analizar.Click
+        Dim Auditoria As AuditFile
+        Dim Numero As Integer = 0, Debito As Decimal = 0, Credito As Decimal = 0, Diferencas As Integer
+        IniciarInfo()
+        AddInfo("Analizar " & NomeFile.Text)
+        Try
+            Using Leitor As New IO.StreamReader(NomeFile.Text)
+                Auditoria = New Serialization.XmlSerializer(GetType(AuditFile)).Deserialize(Leitor)
+            End Using
+        Catch ex As Exception
+            MsgBox("Erro de Serialização:" & ex.Message)
+            Return
+        End Try
+        With Auditoria
+            If .MasterFiles IsNot Nothing Then
+                For Each Tipo As Type In {GetType(GeneralLedger), GetType(Customer), GetType(Supplier), GetType(Product), GetType(TaxTable)}
+                    AddInfo(Tipo.Name & ": " & .MasterFiles.Count(Function(o) Tipo.IsInstanceOfType(o)))
+                Next
+            End If
+            If .SourceDocuments IsNot Nothing AndAlso .SourceDocuments.SalesInvoices IsNot Nothing Then
+                With .SourceDocuments.SalesInvoices
+                    For Each Factura As SourceDocumentsSalesInvoicesInvoice In If(.Invoice, {})
+                        Numero += 1
+                        ' Only documents with status N count in the totals.
+                        If Factura.InvoiceStatus = InvoiceStatus.N Then
+                            For Each Linha As SourceDocumentsSalesInvoicesInvoiceLine In If(Factura.Line, {})
+                                If Linha.ItemElementName = ItemChoiceType2.DebitAmount Then Debito += Linha.Item Else Credito += Linha.Item
+                            Next
+                        End If
+                    Next
+                    Diferencas = Comparar("Documentos", Numero, .NumberOfEntries, "0") + Comparar("Débito", Debito, .TotalDebit) + Comparar("Crédito", Credito, .TotalCredit)
+                End With
+            ElseIf .GeneralLedgerEntries IsNot Nothing Then
+                With .GeneralLedgerEntries
+                    For Each Diario As GeneralLedgerEntriesJournal In If(.Journal, {})
+                        For Each Transaccao As GeneralLedgerEntriesJournalTransaction In If(Diario.Transaction, {})
+                            Numero += 1
+                            For Each Linha As GeneralLedgerEntriesJournalTransactionLine In If(Transaccao.Line, {})
+                                If Linha.ItemElementName = ItemChoiceType1.DebitAmount Then Debito += Linha.Item Else Credito += Linha.Item
+                            Next
+                        Next
+                    Next
+                    Diferencas = Comparar("Movimentos", Numero, .NumberOfEntries, "0") + Comparar("Débito", Debito, .TotalDebit) + Comparar("Crédito", Credito, .TotalCredit)
+                End With
+            End If
+        End With
+        If Diferencas = 0 Then
+            MsgBox("Análise concluída sem diferenças.", MsgBoxStyle.OkOnly)
+        Else
+            MsgBox("Análise concluída com " & Diferencas & " diferença(s).", MsgBoxStyle.Critical)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Adds "Nome: found / declared" to Info, marking a difference; returns 1 when they differ.
+    ''' </summary>
+    Private Function Comparar(ByVal Nome As String, ByVal Lido As Decimal, ByVal Declarado As Decimal, Optional ByVal Formato As String = "0.00") As Integer
+        AddInfo(Nome & ": " & Lido.ToString(Formato) & " / " & Declarado.ToString(Formato) & IIf(Lido = Declarado, "", " <- DIFERENÇA"))
+        Return IIf(Lido = Declarado, 0, 1)
+    End Function
+
+    Private Sub Tm_Load_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tm_Load.Tick
+        Iniciar()
+    End Sub
 End Class
