@@ -6,7 +6,7 @@ Partial Public Class frmSAFT
     Inherits System.Windows.Forms.Form
 
     ' Preenchimento das entradas para a Contabilidade ==============================================================================
-    Private Function PreencherDiario(ByVal CtbSetts As ClsCtbStettings, ByRef Entrada As GeneralLedgerEntries, ByVal DiarioID As Integer, ByVal DiarioCod As String, ByVal DiarioDesc As String) As Boolean
+    Private Function PreencherDiario(ByVal CtbSetts As ClsCtbSettings, ByRef Entrada As GeneralLedgerEntries, ByVal DiarioID As Integer, ByVal DiarioCod As String, ByVal DiarioDesc As String) As Boolean
         Dim RetVal As Boolean = True
 
         Dim TransactionID As String
@@ -452,7 +452,7 @@ Partial Public Class frmSAFT
         Nenhum = 0
         Contabilidade = 1
         Facturacao = 2
-        Integerdo = 3
+        Integrado = 3
     End Enum
 
 End Class

@@ -30,7 +30,7 @@ Partial Public Class frmSAFT
                             & " FROM CCORRENTE AS R INNER JOIN TipoDocumento AS T ON R.IdTipoDocCC = T.IdTipoDoc " _
                             & " LEFT JOIN LINHACCORRENTE AS L ON R.IDCC = L.IDCC WHERE ISNULL(IdLinhaCC,-1) > 0 and IdDocumento = 0  AND TipoEntidadeCC = 1 AND SAFTTipoDoc IN ( 1,2,3,4,6,7) "
 
-        Dim Sentenca As SourceDocumentsSalesInvoicesInvoice = Nothing
+        Dim Fatura As SourceDocumentsSalesInvoicesInvoice = Nothing
         Dim Sentenca_SQL As String = ""
 
         Dim sbConnectionString As SqlConnectionStringBuilder = New SqlConnectionStringBuilder(m_Connect)
@@ -152,8 +152,8 @@ Partial Public Class frmSAFT
 
                     NumDocFT = NumDocFT + 1
 
-                    Sentenca = New SourceDocumentsSalesInvoicesInvoice
-                    With Sentenca
+                    Fatura = New SourceDocumentsSalesInvoicesInvoice
+                    With Fatura
                         IDDoc = "" & dr.GetValue(dr.GetOrdinal("IdDocumento"))
                         TipoDOCFT = "" & dr.GetValue(dr.GetOrdinal("TipoDoc"))
                         SAFTTipoDocCC = "" & dr.GetValue(dr.GetOrdinal("TipoCCDoc"))
@@ -178,7 +178,7 @@ Partial Public Class frmSAFT
                             NIFEFT = "999999990"
                         End If
 
-                        IdCliente = CStr("" & dr.GetValue(dr.GetOrdinal("IdEntidade")))
+                        IdCliente = "" & dr.GetValue(dr.GetOrdinal("IdEntidade"))
 
                         ' When the document's tax ID differs from the client record's, the
                         ' document gets its own Customer entry keyed "client_document", for
@@ -371,7 +371,7 @@ Partial Public Class frmSAFT
                             .Invoice = SalesFatura
                         End With
                     End If
-                    Docs.Invoice(Docs.Invoice.Length - 1) = Sentenca
+                    Docs.Invoice(Docs.Invoice.Length - 1) = Fatura
 
                 End While
 
@@ -438,8 +438,8 @@ Partial Public Class frmSAFT
 
                     NumDocCC = NumDocCC + 1
 
-                    Sentenca = New SourceDocumentsSalesInvoicesInvoice
-                    With Sentenca
+                    Fatura = New SourceDocumentsSalesInvoicesInvoice
+                    With Fatura
                         IDDoc = "" & dr.GetValue(dr.GetOrdinal("IdCC"))
                         TipoDOCFT = "" & dr.GetValue(dr.GetOrdinal("TipoDoc"))
                         SAFTTipoDocCC = "" & dr.GetValue(dr.GetOrdinal("TipoCCDoc"))
@@ -457,7 +457,7 @@ Partial Public Class frmSAFT
                             NIFEFT = "999999990"
                         End If
 
-                        IdCliente = CStr("" & dr.GetValue(dr.GetOrdinal("IdEntidade")))
+                        IdCliente = "" & dr.GetValue(dr.GetOrdinal("IdEntidade"))
 
                         If NIFDFT <> NIFEFT Then
                             ' The customer-account pass joins with "-" and the document pass with
@@ -597,7 +597,7 @@ Partial Public Class frmSAFT
                             .Invoice = SalesFatura
                         End With
                     End If
-                    Docs.Invoice(Docs.Invoice.Length - 1) = Sentenca
+                    Docs.Invoice(Docs.Invoice.Length - 1) = Fatura
 
                 End While
 

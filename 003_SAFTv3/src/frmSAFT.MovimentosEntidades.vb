@@ -57,7 +57,7 @@ Partial Public Class frmSAFT
         Dim decTotalCredito As Decimal                      'Total Credito de Contas
         Dim decTotalDebito As Decimal                       'Total Debito de Contas
 
-        Dim myCTB As New ClsCtbStettings(Me.m_Connect, intTimeOutExecução)
+        Dim myCTB As New ClsCtbSettings(Me.m_Connect, intTimeOutExecução)
         Dim blnDefCtb As Boolean = myCTB.ReadSettings()
         If blnDefCtb = False Then
 

@@ -33,7 +33,7 @@ Partial Public Class frmSAFT
         Dim cmd As SqlCommand
         Dim Reader As SqlDataReader
         Dim K As Integer
-        Dim Seguranca As Integer
+        Dim TimeOut As Integer
         Dim NumLinhas As Integer
 
         Morada = ""
@@ -60,9 +60,9 @@ Partial Public Class frmSAFT
         ConnStrBuilder = New SqlConnectionStringBuilder(m_Connect)
         ' The connection string's Connect Timeout is reused as the timeout for every command in
         ' this function.
-        Seguranca = CInt("" & ConnStrBuilder.Item("Connect Timeout"))
+        TimeOut = CInt("" & ConnStrBuilder.Item("Connect Timeout"))
 
-        Comando = New ComandoSQL(ConnectionSAFT, Seguranca)
+        Comando = New ComandoSQL(ConnectionSAFT, TimeOut)
 
         ' No failure check here, so a missing table on the first run does not stop the rebuild.
         Comando.Execute("DROP TABLE SAFT_ENTIDADE")
@@ -135,7 +135,7 @@ Partial Public Class frmSAFT
 
             With cmd
                 .CommandText = SQLCmd
-                .CommandTimeout = Seguranca
+                .CommandTimeout = TimeOut
                 .CommandType = CommandType.Text
                 Reader = .ExecuteReader
             End With
@@ -160,30 +160,30 @@ Partial Public Class frmSAFT
                 End Select
 
 
-                CodEnt = CStr("" & Reader.GetValue(Reader.GetOrdinal("CodEnt")))
-                NomeEnt = CStr("" & Reader.GetValue(Reader.GetOrdinal("NomeEnt")))
+                CodEnt = "" & Reader.GetValue(Reader.GetOrdinal("CodEnt"))
+                NomeEnt = "" & Reader.GetValue(Reader.GetOrdinal("NomeEnt"))
                 If NomeEnt.Trim.Length = 0 Then
                     NomeEnt = "Designação da Entidade [" + CodEnt + "]"
                     AddInfo("Erro(*): Designação da Entidade ->" + CodEnt)
                 End If
 
 
-                Morada = CStr("" & Reader.GetValue(Reader.GetOrdinal("MoraEnt")))
+                Morada = "" & Reader.GetValue(Reader.GetOrdinal("MoraEnt"))
                 If Morada.Trim.Length = 0 Then
                     Morada = "Desconhecido"
                 End If
 
-                Localidade = CStr("" & Reader.GetValue(Reader.GetOrdinal("LocaEnt")))
+                Localidade = "" & Reader.GetValue(Reader.GetOrdinal("LocaEnt"))
                 If Localidade.Trim.Length = 0 Then
                     Localidade = "Desconhecido"
                 End If
 
-                CPostal = CStr("" & Reader.GetValue(Reader.GetOrdinal("CPostalEnt")))
+                CPostal = "" & Reader.GetValue(Reader.GetOrdinal("CPostalEnt"))
                 If (CPostal.Trim.Length = 0) Then
                     CPostal = "Desconhecido"
                 End If
 
-                NIFEnt = CStr("" & Reader.GetValue(Reader.GetOrdinal("NIFEnt")))
+                NIFEnt = "" & Reader.GetValue(Reader.GetOrdinal("NIFEnt"))
                 If NIFEnt.Trim.Length = 0 Then
                     ' A placeholder tax number is stored so the row is complete. The entity is
                     ' logged so the real number can be entered.
@@ -191,7 +191,7 @@ Partial Public Class frmSAFT
                     AddInfo("Erro(*): Nif da Entidade -> " + CodEnt)
                 End If
 
-                PaisEnt = CStr("" & Reader.GetValue(Reader.GetOrdinal("PaisEnt")))
+                PaisEnt = "" & Reader.GetValue(Reader.GetOrdinal("PaisEnt"))
                 If PaisEnt.Trim.Length = 0 Then
                     PaisEnt = "PT"
                 Else
@@ -207,8 +207,8 @@ Partial Public Class frmSAFT
                 End If
 
 
-                WebEnt = CStr("" & Reader.GetValue(Reader.GetOrdinal("WebEnt")))
-                MailEnt = CStr("" & Reader.GetValue(Reader.GetOrdinal("EmailEnt")))
+                WebEnt = "" & Reader.GetValue(Reader.GetOrdinal("WebEnt"))
+                MailEnt = "" & Reader.GetValue(Reader.GetOrdinal("EmailEnt"))
 
                 For Contador = Cliente To TipoEntidade
                     ' Converter as entidades em clientes e fornecedores
@@ -299,7 +299,7 @@ Partial Public Class frmSAFT
 
                 With cmd
                     .CommandText = SQLCmd
-                    .CommandTimeout = Seguranca
+                    .CommandTimeout = TimeOut
                     .CommandType = CommandType.Text
                     ' The entity reader was closed before this, which lets cmd open a new reader
                     ' on m_Conn.
@@ -311,15 +311,15 @@ Partial Public Class frmSAFT
                     Conta = New GeneralLedger
 
                     With Conta
-                        .AccountID = "" + CStr("" & Reader.GetValue(Reader.GetOrdinal("CodConta")))
-                        .AccountDescription = CStr("" & Reader.GetValue(Reader.GetOrdinal("DescConta")))
+                        .AccountID = "" & Reader.GetValue(Reader.GetOrdinal("CodConta"))
+                        .AccountDescription = "" & Reader.GetValue(Reader.GetOrdinal("DescConta"))
                         If .AccountDescription.Length = 0 Then
                             .AccountDescription = "Descrição da Conta " + .AccountID
                             AddInfo("Erro(*): Conta s/ designação -> " + .AccountID)
                         End If
                         ' A NULL balance is exported as 0.
-                        .OpeningDebitBalance = If(Reader.IsDBNull(Reader.GetOrdinal("DebConta0")), 0, CDec(CStr("" & Reader.GetValue(Reader.GetOrdinal("DebConta0")))))
-                        .OpeningCreditBalance = If(Reader.IsDBNull(Reader.GetOrdinal("CreConta0")), 0, CDec(CStr("" & Reader.GetValue(Reader.GetOrdinal("CreConta0")))))
+                        .OpeningDebitBalance = If(Reader.IsDBNull(Reader.GetOrdinal("DebConta0")), 0, CDec("" & Reader.GetValue(Reader.GetOrdinal("DebConta0"))))
+                        .OpeningCreditBalance = If(Reader.IsDBNull(Reader.GetOrdinal("CreConta0")), 0, CDec("" & Reader.GetValue(Reader.GetOrdinal("CreConta0"))))
                     End With
 
                     ' Item grows by one slot per account. When Nothing it becomes a one-element
@@ -338,20 +338,20 @@ Partial Public Class frmSAFT
                     EntLiga = CInt("" & Reader.GetValue(Reader.GetOrdinal("LigaConta")))
                     ' Nunca preencher as ligadas
                     If ((TipoEntidade = 1 Or TipoEntidade = 2) And (EntLiga = 0)) Then
-                        CodEnt = CStr("" & Reader.GetValue(Reader.GetOrdinal("CodConta")))
-                        NomeEnt = CStr("" & Reader.GetValue(Reader.GetOrdinal("DescConta")))
+                        CodEnt = "" & Reader.GetValue(Reader.GetOrdinal("CodConta"))
+                        NomeEnt = "" & Reader.GetValue(Reader.GetOrdinal("DescConta"))
                         If NomeEnt.Trim.Length = 0 Then
                             NomeEnt = "Conta " + CodEnt + " sem Designação"
                             AddInfo("Erro(*): Conta s/ Designação -> " + CodEnt)
                         End If
 
-                        NIFEnt = CStr("" & Reader.GetValue(Reader.GetOrdinal("NCTRConta")))
+                        NIFEnt = "" & Reader.GetValue(Reader.GetOrdinal("NCTRConta"))
                         If NIFEnt.Trim.Length = 0 Then
                             NIFEnt = "999999990"
                             AddInfo("Erro(*): NIF da Conta -> " + CodEnt)
                         End If
 
-                        PaisEnt = CStr("" & Reader.GetValue(Reader.GetOrdinal("PaisConta")))
+                        PaisEnt = "" & Reader.GetValue(Reader.GetOrdinal("PaisConta"))
                         If PaisEnt.Trim.Length = 0 Then
                             PaisEnt = "PT"
                         Else

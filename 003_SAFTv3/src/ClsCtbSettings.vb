@@ -5,7 +5,7 @@ Option Explicit On
 ''' Holds the account-number ranges (from/to pairs) for mixed, customer and supplier accounts. Slots
 ''' are 1-based, and slot 0 of each array is never filled.
 ''' </summary>
-Public Class ClsCtbStettings
+Public Class ClsCtbSettings
 
 
     Private mvarContaMista_DE(2) As String
@@ -145,9 +145,9 @@ Public Class ClsCtbStettings
 
         Dim AdoCn As SqlClient.SqlConnection = New SqlClient.SqlConnection(m_ConnectSTR)
 
-        Dim Oracle_RS As SqlClient.SqlDataReader
-        Dim Oracle_CMD As SqlClient.SqlCommand
-        Dim Oracle_CMD_Str As String
+        Dim AdoRs As SqlClient.SqlDataReader
+        Dim AdoCmd As SqlClient.SqlCommand
+        Dim AdoCmdStr As String
 
         Dim CodKey As Integer
         Dim ValueKey As String
@@ -164,31 +164,31 @@ Public Class ClsCtbStettings
             Return False
         End Try
 
-        Oracle_CMD = AdoCn.CreateCommand
+        AdoCmd = AdoCn.CreateCommand
 
-        Oracle_CMD_Str = "SELECT * FROM ConfigParam"
+        AdoCmdStr = "SELECT * FROM ConfigParam"
 
         Try
 
             ' The progress maximum is fixed at 30 and does not depend on the row count.
             RaiseEvent OnBegin(30)
 
-            With Oracle_CMD
-                .CommandText = Oracle_CMD_Str
+            With AdoCmd
+                .CommandText = AdoCmdStr
                 .CommandType = CommandType.Text
                 .CommandTimeout = m_TempoCN
-                Oracle_RS = .ExecuteReader
+                AdoRs = .ExecuteReader
             End With
 
-            Do While Oracle_RS.Read()
+            Do While AdoRs.Read()
                 RaiseEvent OnExecute()
 
                 ' Under Option Strict Off the string is converted implicitly to Integer. A null or
                 ' non-numeric CodKey throws, and the generic handler catches it.
-                CodKey = "" & Oracle_RS.GetValue(Oracle_RS.GetOrdinal("CodKey"))
+                CodKey = "" & AdoRs.GetValue(AdoRs.GetOrdinal("CodKey"))
                 ' Concatenating with "" turns a null ValueKey into an empty string, which
                 ' overwrites any default.
-                ValueKey = "" & Oracle_RS.GetValue(Oracle_RS.GetOrdinal("ValueKey"))
+                ValueKey = "" & AdoRs.GetValue(AdoRs.GetOrdinal("ValueKey"))
 
                 ' In codes 10-51 and 110-151, the tens digit picks the slot and the units digit
                 ' picks from (0) or to (1). For example, 130 is supplier slot 3 "from". Unknown
@@ -247,20 +247,20 @@ Public Class ClsCtbStettings
 
             Loop
 
-            Oracle_RS.Close()
+            AdoRs.Close()
 
-        Catch Salesforce As SqlClient.SqlException
-
-            ReadSettings = False
-            MsgBox("Erro SQL em Settings CTB:" & Salesforce.Message)
-        Catch Salesforce As DataException
-            ReadSettings = False
-            MsgBox("Erro DATA em Settings CTB:" & Salesforce.Message)
-
-        Catch Salesforce As Exception
+        Catch ex As SqlClient.SqlException
 
             ReadSettings = False
-            MsgBox("Erro Genérico em Settings CTB:" & Salesforce.Message)
+            MsgBox("Erro SQL em Settings CTB:" & ex.Message)
+        Catch ex As DataException
+            ReadSettings = False
+            MsgBox("Erro DATA em Settings CTB:" & ex.Message)
+
+        Catch ex As Exception
+
+            ReadSettings = False
+            MsgBox("Erro Genérico em Settings CTB:" & ex.Message)
 
         End Try
 
