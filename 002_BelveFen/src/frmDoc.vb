@@ -37,7 +37,7 @@ Public Class frmDoc
         m_Senha = objCn("PWD").ToString
     End Sub
 
-    Private Sub frmEnc_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDoc_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Text = "Exportar YET Invoice - "
 
@@ -104,7 +104,7 @@ Public Class frmDoc
         Me.InfoTxt.Text = s
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_File.Click
+    Private Sub bt_File_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_File.Click
         With oSave
             .Filter = "Ficheiros XML(*.xml)|*.xml"
             ' The suggested name pads the number to six digits, e.g. DocNumero 42 gives

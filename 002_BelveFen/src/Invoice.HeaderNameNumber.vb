@@ -11,7 +11,6 @@ Imports System.Xml.Serialization
  System.ComponentModel.DesignerCategoryAttribute("code"), _
  System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)> _
 Public Class InvoiceInvoiceHeaderInvoiceName
-    Inherits System.Object
 
     Private invoiceCodeField As String
 
@@ -48,7 +47,6 @@ End Class
  System.ComponentModel.DesignerCategoryAttribute("code"), _
  System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True)> _
 Public Class InvoiceInvoiceHeaderInvoiceNumber
-    Inherits System.Object
 
     Private invoiceTypeField As InvoiceInvoiceHeaderInvoiceNumberInvoiceType
 
