@@ -114,7 +114,7 @@ Namespace Cyraren.Classes
 
         Public ReadOnly Property Erro() As Boolean
             Get
-                Erro = CBool(m_erro <> -1)
+                Erro = m_erro <> -1
             End Get
         End Property
 
