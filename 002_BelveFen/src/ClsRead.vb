@@ -102,12 +102,11 @@ Public Class ClsRead
     End Property
 
     Public Function ReadFile() As Boolean
-        Dim RetErr As String = ""
+        Dim Linha As String = ""
         Dim RetVal As Boolean = True
 
         Dim myFStream As FileStream = Nothing
         Dim myStreamR As StreamReader
-        Dim decChr As Char
         Dim decPonto As Decimal = 1.5D
 
         Try
@@ -117,46 +116,46 @@ Public Class ClsRead
             myStreamR.BaseStream.Seek(0, SeekOrigin.Begin)
 
             Dim cCamp As String = ""
-            Dim [cStr] As String = ""
+            Dim Valor As String = ""
 
             While myStreamR.Peek > -1
-                RetErr = myStreamR.ReadLine
+                Linha = myStreamR.ReadLine
                 ' Lines are "NN=value", e.g. "05=123" gives code "05" and value "123". Shorter
                 ' lines, lines without "=" at index 2 and unknown codes are skipped; a repeated
                 ' code keeps its last value.
-                If RetErr.Length > 2 AndAlso RetErr.Substring(2, 1) = "=" Then
-                    cCamp = RetErr.Substring(0, 2)
-                    [cStr] = RetErr.Substring(3)
+                If Linha.Length > 2 AndAlso Linha.Substring(2, 1) = "=" Then
+                    cCamp = Linha.Substring(0, 2)
+                    Valor = Linha.Substring(3)
 
                     Select Case cCamp
                         Case "01"   'Empresa (nome para ficheiro)
-                            m_Empresa = "" & [cStr].Trim
+                            m_Empresa = Valor.Trim
                         Case "02"   'Morada
-                            m_Morada = "" & [cStr].Trim
+                            m_Morada = Valor.Trim
                         Case "03"   'Cidade
-                            m_Cidade = "" & [cStr].Trim
+                            m_Cidade = Valor.Trim
                         Case "04"   'Codigo Postal
-                            m_CPostal = "" & [cStr].Trim
+                            m_CPostal = Valor.Trim
                         Case "05"   'NIF
-                            m_NIF = "" & [cStr].Trim
+                            m_NIF = Valor.Trim
                         Case "06"
-                            m_CSCity = "" & [cStr].Trim
+                            m_CSCity = Valor.Trim
                         Case "07"
-                            m_CSNumero = "" & [cStr].Trim
+                            m_CSNumero = Valor.Trim
                         Case "08"   'Capital social
                             ' 1.5 formatted as "#.#" shows the current culture's decimal separator
                             ' at index 1; the value is switched to that separator so CDec parses
                             ' it, e.g. "1000.50" becomes "1000,50" under a comma culture.
                             If decPonto.ToString("#.#").Substring(1, 1) = "." Then
-                                [cStr] = [cStr].Replace(",", ".")
+                                Valor = Valor.Replace(",", ".")
                             Else
-                                [cStr] = [cStr].Replace(".", ",")
+                                Valor = Valor.Replace(".", ",")
                             End If
                             ' An empty or non-numeric value makes CDec throw; the handler below
                             ' returns False with the message.
-                            m_CSocial = CDec("" & [cStr].Trim)
+                            m_CSocial = CDec(Valor.Trim)
                         Case "09"   'Ano da contabilidade
-                            m_AnoCTB = CInt([cStr].Trim)
+                            m_AnoCTB = CInt(Valor.Trim)
                     End Select
                 End If
             End While
