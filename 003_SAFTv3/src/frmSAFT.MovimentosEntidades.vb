@@ -54,9 +54,6 @@ Partial Public Class frmSAFT
         Dim intRegistos As Integer = 0
         Dim intTotalRegistosFichContas As Integer = 0
 
-        Dim decTotalCredito As Decimal                      'Total Credito de Contas
-        Dim decTotalDebito As Decimal                       'Total Debito de Contas
-
         Dim myCTB As New ClsCtbSettings(Me.m_Connect, intTimeOutExecução)
         Dim blnDefCtb As Boolean = myCTB.ReadSettings()
         If blnDefCtb = False Then
